@@ -39,7 +39,7 @@ Partial Public Class frmAngebote
         gbxAngebote.Text = "Liste der Angebote"
 
         'Die DataGridView mit einem Leerstring zurücksetzen, sonst friert das Programm ein
-        dgvKundenListe.DataSource = ""
+        dgvKundenListe.DataSource = Nothing
 
         'Button mit Status für den Suchvorgang
         cmdFiltern.Text = "Bitte warten..."
@@ -246,7 +246,7 @@ Partial Public Class frmAngebote
 
         gbxReifenSuchen.Text = ""
 
-        dgvReifenSuche.DataSource = ""
+        dgvReifenSuche.DataSource = Nothing
 
     End Sub
 

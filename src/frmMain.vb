@@ -51,7 +51,7 @@ Public Class frmMain
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub frmMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Application.Exit()
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
@@ -287,7 +287,7 @@ Public Class frmMain
         Dim strSucheKennzeichen As String = txtSucheKennzeichen.Text
         Dim strFilterausdruck As String = ""
         ' Clearing the binding first lets the grid take the new table as a fresh source.
-        dgvKundenMain.DataSource = ""
+        dgvKundenMain.DataSource = Nothing
 
         If strSucheVorname = "" Then
             strSucheVorname = " AND Vorname LIKE '%'"
@@ -392,8 +392,8 @@ Public Class frmMain
         Dim intRowIndex As Integer = e.RowIndex
 
         'Alle Informationen zur Datenübertragung löschen 
-        dgvReifenMain.DataSource = ""
-        dgvReifenAngebotMain.DataSource = ""
+        dgvReifenMain.DataSource = Nothing
+        dgvReifenAngebotMain.DataSource = Nothing
         WbAngebot.Navigate("")
         WbKunde.Navigate("")
         g_intIDKundenAngebotManuell = 0
@@ -564,7 +564,7 @@ Public Class frmMain
         gbxReifenMain.Text = ""
 
         ' Reifen anzeigen
-        dgvReifenMain.DataSource = ""
+        dgvReifenMain.DataSource = Nothing
         ' Repainting now shows the emptied grid while the new result is being bound.
         Me.Refresh()
 

@@ -227,7 +227,7 @@ Public Class frmManuellesAngebot
 
         g_bytAnzahlAngeboteProKunde = 0
         WbAngebot.Navigate("")
-        DgvSucheProfil.DataSource = ""
+        DgvSucheProfil.DataSource = Nothing
     End Sub
 
     ''' <summary>

@@ -300,7 +300,7 @@ Public Class frmReifen
         'Löscht die Gridview-Liste und schreibt der Kopfzeile "0 Datensätze"
         gbxReifen.Text = "0 Datensätze"
         ' Clears the grid before the new search runs.
-        dgvReifen.DataSource = ""
+        dgvReifen.DataSource = Nothing
 
         'Passt die Beschreibung des Buttons an und schreibt ihn in roter Farbe, 
         '=> damit der User während der vorhandenen Suchzeit nicht dauernd auf den Button 
@@ -417,7 +417,7 @@ Public Class frmReifen
     Private Sub cmdZurücksetzen_Click(sender As Object, e As EventArgs) Handles cmdZurücksetzen.Click
         'Löscht die Gridview-Liste und schreibt der Kopfzeile "0 Datensätze"
         gbxReifen.Text = "0 Datensätze"
-        dgvReifen.DataSource = ""
+        dgvReifen.DataSource = Nothing
         'Setzt alle Comboboxen auf "- Alle -"
         cboFabrikat.Text = "- Alle -"
         cboProfil.Text = "- Alle -"

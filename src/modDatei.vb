@@ -126,9 +126,9 @@ Module modDatei
             ' Datei vorhanden vorhanden
             If InStr(strDateiname, "Kunden") Then
                 ' Mangel-Kunden-Liste?
-                DimensionMangleListePruefenUndKorrigieren(strDateiname)
+                DimensionMangleListePruefenUndKorrigieren(strFileName)
 
-                ' DimensionMangleListePruefenUndKorrigieren receives the bare file name and runs
+                ' DimensionMangleListePruefenUndKorrigieren receives the full path and runs
                 ' before the XML is read.
                 g_dsMangelKundenReifen.ReadXml(strFileName)
 

@@ -702,7 +702,7 @@ Module modShare
             Try
                 ' GetFiles with AllDirectories throws on the first folder it cannot read. The
                 ' Catch then drops that whole root, even if the exe lies elsewhere under it.
-                Dim exeDateien() As String = Directory.GetFiles(strPfad, pdfViewerName, SearchOption.AllDirectories)                                                    ' Suche rekursiv nach der PDF-Viewer-Datei
+                Dim exeDateien() As String = Directory.GetFiles(strPfad, pdfViewerName, IO.SearchOption.AllDirectories)                                                    ' Suche rekursiv nach der PDF-Viewer-Datei
                 ' If several copies exist under one root, the first one GetFiles returns is used.
                 If exeDateien.Length > 0 Then Return exeDateien(0)
             Catch

@@ -1,0 +1,69 @@
+Imports System.Collections.Concurrent
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' Runs the program's code on one thread of its own (the default form instances of My.Forms
+''' belong to a thread) and answers the message boxes and input boxes that the jobs open, as a user
+''' would.
+''' </summary>
+Friend Module Oberflaeche
+    Private ReadOnly m_Aufträge As New BlockingCollection(Of Action)
+    Private m_Thread As Thread
+    ''' <summary>Answers for the next Yes/No boxes, in order; with none left the first button is pressed.</summary>
+    Public ReadOnly Antworten As New Queue(Of String)
+    ''' <summary>Text typed into the next input boxes, in order; with none left the proposal stays.</summary>
+    Public ReadOnly Eingaben As New Queue(Of String)
+    ''' <summary>The text of every message box the jobs showed.</summary>
+    Public ReadOnly Meldungen As New List(Of String)
+
+    Public Sub Ausführen(aktion As Action)
+        If m_Thread Is Nothing Then
+            m_Thread = New Thread(AddressOf Schleife) With {.IsBackground = True}
+            m_Thread.SetApartmentState(ApartmentState.STA)
+            m_Thread.Start()
+        End If
+        Dim fehler As Exception = Nothing
+        Using fertig As New ManualResetEventSlim()
+            m_Aufträge.Add(Sub()
+                               Try
+                                   aktion()
+                                   Application.DoEvents()
+                               Catch ex As Exception
+                                   fehler = ex
+                               End Try
+                               fertig.Set()
+                           End Sub)
+            If Not fertig.Wait(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("Die Oberfläche antwortet nicht.")
+        End Using
+        If fehler IsNot Nothing Then Throw New Exception(fehler.ToString(), fehler)
+    End Sub
+
+    Private Sub Schleife()
+        Dim uhr As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler uhr.Tick, AddressOf DialogeBeantworten
+        uhr.Start()
+        For Each auftrag In m_Aufträge.GetConsumingEnumerable()
+            auftrag()
+        Next
+    End Sub
+
+    Private Sub DialogeBeantworten(sender As Object, e As EventArgs)
+        For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
+            Dim knöpfe = form.Controls.OfType(Of Button).ToList()
+            If form.GetType().Name = "MessageBoxForm" Then
+                Meldungen.Add(form.Text & ": " & CStr(form.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)))
+                Dim antwort As String = If(knöpfe.Count > 1 AndAlso Antworten.Count > 0, Antworten.Dequeue(), knöpfe(0).Text)
+                knöpfe.First(Function(k) k.Text = antwort).PerformClick()
+            ElseIf form.GetType() Is GetType(Form) AndAlso knöpfe.Any(Function(k) k.Text = "OK") Then
+                If Eingaben.Count > 0 Then form.Controls.OfType(Of TextBox).First().Text = Eingaben.Dequeue()
+                knöpfe.First(Function(k) k.Text = "OK").PerformClick()
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Runs a private handler or routine of a form as its event would.</summary>
+    Public Sub Aufrufen(ziel As Object, methode As String, ParamArray argumente() As Object)
+        ziel.GetType().GetMethod(methode, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(ziel, argumente)
+    End Sub
+End Module
