@@ -62,6 +62,11 @@ Friend Module Oberflaeche
         Next
     End Sub
 
+    ''' <summary>A click on a control, also on one that lies on a tab page not shown.</summary>
+    Public Sub Klicken(steuerelement As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(steuerelement, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Runs a private handler or routine of a form as its event would.</summary>
     Public Sub Aufrufen(ziel As Object, methode As String, ParamArray argumente() As Object)
         ziel.GetType().GetMethod(methode, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(ziel, argumente)

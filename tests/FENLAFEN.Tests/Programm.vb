@@ -17,7 +17,11 @@ Friend Module Programm
                 File.Copy(strDatei, Path.Combine(Ordner, unterordner, Path.GetFileName(strDatei)))
             Next
         Next
+        ' the stand-ins (stubs/) file what they did under Ablage in the working folder
+        Environment.CurrentDirectory = Ordner
         Ausführen(Sub()
+                      Dim asStr As String = Suche_Adobe_exe()
+                      If asStr <> String.Empty Then g_strAcrobatExe = asStr
                       g_strPfadTool = Ordner
                       SetAlleOrdner()
                       GetHerstellerListe()
@@ -55,6 +59,16 @@ Friend Module Programm
                       aaStart()
                   End Sub)
     End Sub
+
+    ''' <summary>The lines the stand-ins of xdg-open, explorer and Acrobat wrote, once there are at least intAnzahl.</summary>
+    Public Function Geöffnet(intAnzahl As Integer) As String()
+        Dim strDatei As String = Path.Combine(Ordner, "Ablage", "Geöffnet.txt")
+        For i As Integer = 1 To 100
+            If File.Exists(strDatei) AndAlso File.ReadAllLines(strDatei).Length >= intAnzahl Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return If(File.Exists(strDatei), File.ReadAllLines(strDatei), {})
+    End Function
 
     Public Function Datei(relativerPfad As String) As String
         Return Path.Combine(Ordner, relativerPfad.Replace("\", "/"))
