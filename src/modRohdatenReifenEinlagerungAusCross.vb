@@ -175,12 +175,10 @@ Module modRohdatenReifenEinlagerungAusCross
     ''' Stores in Stück how many rows of the whole table share the row's group and have Ersetzen =
     ''' Ja, compared case-insensitively. Example: dimensions '205/55 R16' and '205/60 R16' under one
     ''' plate and location both give '205/5', so with two of three such rows flagged, each gets 2.
-    ''' The loop ends at the second-to-last row, so the last row's count comes only from
-    ''' SetReifenStückZahlProKunde.
     ''' </summary>
     Private Sub GetStückZahl()
         With m_dt_ReifenEinlagerung
-            For i As Integer = 0 To .Rows.Count - 2
+            For i As Integer = 0 To .Rows.Count - 1
                 Dim strKennzeichen As String = .Rows(i)("Kennzeichen").ToString()
                 Dim strLagerort As String = .Rows(i)("Lagerort").ToString()
                 ' Substring(0, 5) requires a Dimension of at least five characters; a shorter
@@ -366,7 +364,7 @@ Module modRohdatenReifenEinlagerungAusCross
             If DOT_Jahr(r("Prod.Woche").ToString()) - (g_aktuellesJahr - m_intMaximaleDOT) <= 0 And r("Prod.Woche").ToString() <> "" Then
                 r("Ersetzen") = "Ja"
                 r("Mangelbeschreibung") = "Reifenalter"
-            ElseIf r("Profiltiefe").ToString().Replace(","c, "."c) <= m_dblMaximaleProfilTiefe Then
+            ElseIf Double.Parse(r("Profiltiefe").ToString().Replace(","c, "."c), Globalization.CultureInfo.InvariantCulture) <= m_dblMaximaleProfilTiefe Then
                 r("Ersetzen") = "Ja"
                 r("Mangelbeschreibung") = "Profiltiefe"
             End If

@@ -14,6 +14,10 @@ Friend Module Oberflaeche
     Public ReadOnly Antworten As New Queue(Of String)
     ''' <summary>Text typed into the next input boxes, in order; with none left the proposal stays.</summary>
     Public ReadOnly Eingaben As New Queue(Of String)
+    ''' <summary>Files to choose in the next open-file dialogs, in order; with none left the dialog is cancelled.</summary>
+    Public ReadOnly Dateien As New Queue(Of String)
+    ''' <summary>What a user does in a form of the program that a job opens as a dialog, by its type name.</summary>
+    Public ReadOnly Formulare As New Dictionary(Of String, Action(Of Form))
     ''' <summary>The text of every message box the jobs showed.</summary>
     Public ReadOnly Meldungen As New List(Of String)
 
@@ -55,6 +59,15 @@ Friend Module Oberflaeche
                 Meldungen.Add(form.Text & ": " & CStr(form.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)))
                 Dim antwort As String = If(knöpfe.Count > 1 AndAlso Antworten.Count > 0, Antworten.Dequeue(), knöpfe(0).Text)
                 knöpfe.First(Function(k) k.Text = antwort).PerformClick()
+            ElseIf form.GetType().Name = "DialogForm" Then
+                If Dateien.Count > 0 Then
+                    form.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = Dateien.Dequeue()
+                    knöpfe.First(Function(k) k.Text = "Open").PerformClick()
+                Else
+                    knöpfe.First(Function(k) k.Text = "Cancel").PerformClick()
+                End If
+            ElseIf Formulare.ContainsKey(form.GetType().Name) AndAlso form.Visible Then
+                Formulare(form.GetType().Name)(form)
             ElseIf form.GetType() Is GetType(Form) AndAlso knöpfe.Any(Function(k) k.Text = "OK") Then
                 If Eingaben.Count > 0 Then form.Controls.OfType(Of TextBox).First().Text = Eingaben.Dequeue()
                 knöpfe.First(Function(k) k.Text = "OK").PerformClick()

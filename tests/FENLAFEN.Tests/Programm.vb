@@ -5,18 +5,15 @@
 ''' </summary>
 Friend Module Programm
     Public ReadOnly Ordner As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Programm")
+    ''' <summary>Where the tests put the files a user picks for an import (not a folder of the program).</summary>
+    Public ReadOnly Eingang As String = Directory.CreateDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Eingang")).FullName
     Private m_bolVorbereitet As Boolean
 
     ''' <summary>FrmStart Load and Shown up to StarteTool: folders, brand lists, users, user settings.</summary>
     Public Sub Vorbereiten()
         If m_bolVorbereitet Then Return
         If Directory.Exists(Ordner) Then Directory.Delete(Ordner, True)
-        For Each unterordner In {"Konfig", "Quellen"}
-            Directory.CreateDirectory(Path.Combine(Ordner, unterordner))
-            For Each strDatei In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, unterordner))
-                File.Copy(strDatei, Path.Combine(Ordner, unterordner, Path.GetFileName(strDatei)))
-            Next
-        Next
+        GelieferteDaten()
         ' the stand-ins (stubs/) file what they did under Ablage in the working folder
         Environment.CurrentDirectory = Ordner
         Ausführen(Sub()
@@ -34,16 +31,41 @@ Friend Module Programm
         m_bolVorbereitet = True
     End Sub
 
-    ''' <summary>What StarteTool sets from the start form's fields before it calls aaStart.</summary>
-    Public Sub Starten(Optional strSaison As String = "Winter")
+    ''' <summary>The data that ships with the program, and no offers, imports or bad list.</summary>
+    Public Sub GelieferteDaten()
+        For Each unterordner In {"Konfig", "Quellen"}
+            Directory.CreateDirectory(Path.Combine(Ordner, unterordner))
+            For Each strDatei In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, unterordner))
+                File.Copy(strDatei, Path.Combine(Ordner, unterordner, Path.GetFileName(strDatei)), True)
+            Next
+        Next
+        File.Delete(Datei("Konfig\KonfigBadListe.xml"))
+        For Each strOrdner In {"Angebote", "Rohdaten", "Exporte"}
+            If Directory.Exists(Datei(strOrdner)) Then Directory.Delete(Datei(strOrdner), True)
+        Next
+        If m_bolVorbereitet Then Ausführen(Sub() SetAlleOrdner())
+    End Sub
+
+    ''' <summary>
+    ''' What StarteTool sets from the start form's fields before it calls aaStart, on the shipped data
+    ''' unless a test gives its own; the level is the one the test's own call sets (0 = DEMO).
+    ''' </summary>
+    Public Sub Starten(Optional strSaison As String = "Winter", Optional intStufe As Integer = 0, Optional bolGelieferteDaten As Boolean = True)
         Vorbereiten()
+        If bolGelieferteDaten Then GelieferteDaten()
         Ausführen(Sub()
+                      FENLAFEN.My.MyProject.Forms.frmMain.Dispose()
+                      g_intNutzerStufe = intStufe
+                      g_bolAnsichtFürServiceBerater = (intStufe = 0)
                       g_dsMangelKundenReifen = New DataSet
                       g_dsGesamteReifenListeAusXML = New DataSet
                       g_dsReifenFavoriten = New DataSet
                       g_dsReifenBadListe = New DataSet
                       g_dsAngeboteKundenReifenManuell = New DataSet
-                      g_DSetHerstellerFavoriten.Clear()
+                      g_dsAngeboteKundenReifenFürSaison = New DataSet
+                      g_dsAngeboteKundenReifenFürGanzjahr = New DataSet
+                      bolUmsatzBerechnet = False
+                      g_DSetHerstellerFavoriten = New DataSet
                       g_DSetHerstellerFavoriten.ReadXml(g_strPfadTool & "\Konfig\KonfigHersteller.xml")
                       GetNettoMontagekostenEinenReifen()
                       GetNettoMontagekostenZweiReifen()
@@ -60,6 +82,17 @@ Friend Module Programm
                   End Sub)
     End Sub
 
+    ''' <summary>Starts and opens frmMain, as StarteTool does after aaStart.</summary>
+    Public Function Hauptfenster(Optional strSaison As String = "Winter", Optional intStufe As Integer = 0, Optional bolGelieferteDaten As Boolean = True) As FENLAFEN.frmMain
+        Starten(strSaison, intStufe, bolGelieferteDaten)
+        Dim form As FENLAFEN.frmMain = Nothing
+        Ausführen(Sub()
+                      form = FENLAFEN.My.MyProject.Forms.frmMain
+                      form.Show()
+                  End Sub)
+        Return form
+    End Function
+
     ''' <summary>The lines the stand-ins of xdg-open, explorer and Acrobat wrote, once there are at least intAnzahl.</summary>
     Public Function Geöffnet(intAnzahl As Integer) As String()
         Dim strDatei As String = Path.Combine(Ordner, "Ablage", "Geöffnet.txt")
@@ -70,7 +103,14 @@ Friend Module Programm
         Return If(File.Exists(strDatei), File.ReadAllLines(strDatei), {})
     End Function
 
+    ''' <summary>A file of the program's folder, by the relative path that the program uses.</summary>
     Public Function Datei(relativerPfad As String) As String
         Return Path.Combine(Ordner, relativerPfad.Replace("\", "/"))
+    End Function
+
+    ''' <summary>A CSV file for an import, from its lines, in the encoding the program reads.</summary>
+    Public Function Csv(strPfad As String, ParamArray zeilen() As String) As String
+        File.WriteAllLines(strPfad, zeilen, New Text.UTF8Encoding(False))
+        Return strPfad
     End Function
 End Module

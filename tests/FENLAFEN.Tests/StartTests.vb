@@ -3,7 +3,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub Start_listet_die_Kunden_und_schreibt_die_Angebotsvorschau()
-        Programm.Starten()
+        Dim form = Programm.Hauptfenster()
         Assert.Equal(3, g_dsMangelKundenReifen.Tables(0).Rows.Count)
         ' six winter tyres are listed; the profile with "*" is left out
         Assert.Equal(5, g_dsReifenListe_Saison.Tables(0).Rows.Count)
@@ -12,16 +12,12 @@ Public Class StartTests
         Assert.Contains("<Dimension>205/55 R16 91 H</Dimension>", File.ReadAllText(Programm.Datei("Quellen\Mangel_Kunden_Reifen.xml")))
 
         Dim intZeilen As Integer
-        Oberflaeche.Ausführen(Sub()
-                                  FENLAFEN.My.MyProject.Forms.frmMain.Show()
-                                  intZeilen = FENLAFEN.My.MyProject.Forms.frmMain.dgvKundenMain.Rows.Count
-                              End Sub)
+        Oberflaeche.Ausführen(Sub() intZeilen = form.dgvKundenMain.Rows.Count)
         Assert.Equal(3, intZeilen)
         Dim strVorschau As String = File.ReadAllText(Programm.Datei("Angebote\Angebotsvorschau.html"))
         Assert.Contains("ContiWinterContact TS 850", strVorschau)
         Assert.Contains("Alpin 6", strVorschau)
         Assert.Contains("AB-HM 123", File.ReadAllText(Programm.Datei("Angebote\Kunde.html")))
-        Oberflaeche.Ausführen(Sub() FENLAFEN.My.MyProject.Forms.frmMain.Hide())
     End Sub
 
 End Class
