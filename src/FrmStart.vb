@@ -511,6 +511,10 @@ Public Class FrmStart
 
     End Sub
 
+    Private Sub smiInfoProgrammversion_Click(sender As Object, e As EventArgs) Handles smiInfoProgrammversion.Click
+        MessageBox.Show(g_ToolBezeichnung, "Programmversion")
+    End Sub
+
     Private Sub smiHerstellerFavoriten_Click_1(sender As Object, e As EventArgs) Handles smiHerstellerFavoriten.Click
         frmKonfHersteller.Show()
     End Sub

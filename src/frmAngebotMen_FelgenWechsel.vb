@@ -43,7 +43,7 @@ Public Class frmAngebotMenüFelgenWechsel
         ' The view is rebuilt from table 0 each time the form is shown, so it reflects the shared
         ' data set at that moment.
         m_dvGanzjahresreifen_ManuellesAngebot = New DataView(g_dsGanzjahresreifen_ManuellesAngebot.Tables(0))
-        m_dvGanzjahresreifen_ManuellesAngebot.Sort = "MatchCode, LD, kmh"
+        m_dvGanzjahresreifen_ManuellesAngebot.Sort = "MatchCode, LdWert, kmh"
 
         Call GetReifenSucheAnzeigen()
         frmAngebote.Enabled = False

@@ -6,7 +6,7 @@ Partial Public Class frmAngebote
     ''' anything FilterKundenListe reads from g_strSaison already sees the restored value; focus
     ''' then goes back to the customer grid.
     ''' </summary>
-    Private Sub frmAngebote_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmAngebote_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         'beim Schließen des Kundenanlagefensters, Hauptfenster wieder aufrufen
 
         g_strSaison = m_strTempSaison
@@ -24,8 +24,9 @@ Partial Public Class frmAngebote
     ''' GetFilterAngebote and StatusAusgeben run, so those calls never meet an empty selection. The
     ''' main window is hidden only after loading has finished.
     ''' </summary>
-    Private Sub frmAngebote_Shown(sender As Object, e As EventArgs)
+    Private Sub frmAngebote_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
+        m_strTempSaison = g_strSaison
         optSaison.Text = g_strSaison & "-Reifen"
 
         LadeCboAnzahlAngebote()

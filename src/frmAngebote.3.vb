@@ -529,7 +529,7 @@ Partial Public Class frmAngebote
 
     Private Sub cmdÄndern3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdÄndern3.Click
 
-        SetNeueReifenAuswahl(3, cmdÄndern3.Text, cmdÄndern2)
+        SetNeueReifenAuswahl(3, cmdÄndern3.Text, cmdÄndern3)
 
     End Sub
 

@@ -789,6 +789,10 @@ Public Class frmMain
     Private Sub smiInfoFeedback_Click(sender As Object, e As EventArgs) Handles smiInfoFeedback.Click
         EmailMitOutlookVersenden("feedback@fenlafen.example", "Feedback FENLAFEN", "", False, "")
     End Sub
+    Private Sub smiInfoProgrammversion_Click(sender As Object, e As EventArgs) Handles smiInfoProgrammversion.Click
+        MessageBox.Show(g_ToolBezeichnung, "Programmversion")
+    End Sub
+
     Private Sub SmiKonfigNutzerDaten_Click(sender As Object, e As EventArgs) Handles smiKonfigAngebotsdaten.Click
         frmAngebotsDaten.Show()
     End Sub

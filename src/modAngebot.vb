@@ -588,7 +588,7 @@ Module modAngebot
         m_bolReifenAngebotAnzeigen = bolReifenAngebotAnzeigen
         m_strAngeboteneFabrikateAusReifenListe = ""
         g_bolAnzahlReifenDesKundenPlusEins = False
-        g_intAnzahlReifenDesKunden = 0
+        If Not g_bolStückzahlReifenÄndern Then g_intAnzahlReifenDesKunden = 0
         If getDaten_Validierung(g_intID_Kundenreifen) = False Then
             g_arrReifenIDSaison(0) = 0
             Exit Sub

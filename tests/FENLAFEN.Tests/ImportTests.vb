@@ -32,6 +32,17 @@ Public Class ImportTests
         Return XDocument.Load(Programm.Datei("Quellen\Mangel_Kunden_Reifen.xml")).Descendants("Kundenzeile").ToList()
     End Function
 
+    ''' <summary>The price-list import as FrmStart_Shown starts it for level 2, with the answers to its questions.</summary>
+    Private Sub PreislisteEinlesen(ParamArray antworten() As String)
+        For Each strAntwort In antworten
+            Oberflaeche.Antworten.Enqueue(strAntwort)
+        Next
+        Oberflaeche.Ausführen(Sub()
+                                  g_intNutzerStufe = 2
+                                  GetRohdaten_b4t()
+                              End Sub)
+    End Sub
+
     <Fact>
     Public Sub B4t_Preisliste_ersetzt_die_b4t_Reifen()
         Programm.Starten()
@@ -46,11 +57,7 @@ Public Class ImportTests
                      B4tZeile("X4", "Pirelli", "205/55R16 91H Pirelli P Zero", "PKW", "SOMMER", "16.00", "P Zero", "80.00", strDot:="2022"),
                      B4tZeile("X5", "Pirelli", "315/80R22.5 Pirelli FH01", "LKW", "SOMMER", "16.00", "FH01", "300.00"),
                      B4tZeile("X6", "Pirelli", "205/55R16 91H Pirelli ohne Saison", "PKW", "ALLE", "16.00", "P6", "70.00"))
-        Oberflaeche.Antworten.Enqueue("Yes")
-        Oberflaeche.Ausführen(Sub()
-                                  g_intNutzerStufe = 2
-                                  GetRohdaten_b4t()
-                              End Sub)
+        PreislisteEinlesen("Yes")
 
         ' the run-flat, 13-inch, demo, DOT, truck and season-less lines are left out
         Dim zeilen = Reifenzeilen()
@@ -76,12 +83,7 @@ Public Class ImportTests
                      "5Q0601;Continental;WinterContact TS 870;205;55;16;;91;H;205/55 R16 91H;10 WI;https://eprel.example/5Q0601;4;Stk;150,00;98,40;",
                      "5Q0602;Dunlop;Winter Sport 5;205;55;16;;91;H;Notrad;11 NOT;;1;Stk;90,00;60,00;",
                      "5Q0603;BFGoodrich;All-Terrain;235;75;15;;104;S;Gelände;40 OFF;;1;Stk;190,00;140,00;")
-        Oberflaeche.Antworten.Enqueue("Yes")
-        Oberflaeche.Antworten.Enqueue("Yes")
-        Oberflaeche.Ausführen(Sub()
-                                  g_intNutzerStufe = 2
-                                  GetRohdaten_b4t()
-                              End Sub)
+        PreislisteEinlesen("Yes", "Yes")
 
         Assert.Contains(Oberflaeche.Meldungen, Function(m) m.Contains("OTLG-Einkauf-Winter"))
         Dim zeilen = Reifenzeilen()
@@ -101,12 +103,7 @@ Public Class ImportTests
         Programm.Csv(Programm.Datei("Rohdaten\otlg.csv"), "IS Code;" & OTLG_KOPF,
                      "A1;5Q0701;Michelin;Primacy 4;205;55;16;;91;V;205/55 R16 91V;12 SO;;4;Stk;150,00;77,70;120,00",
                      "A2;5Q0702;Michelin;CrossClimate 2;205;55;16;;91;V;205/55 R16 91V;13 GJ;;4;Stk;160,00;88,80;130,00")
-        Oberflaeche.Antworten.Enqueue("Yes")
-        Oberflaeche.Antworten.Enqueue("Yes")
-        Oberflaeche.Ausführen(Sub()
-                                  g_intNutzerStufe = 2
-                                  GetRohdaten_b4t()
-                              End Sub)
+        PreislisteEinlesen("Yes", "Yes")
 
         Assert.Contains(Oberflaeche.Meldungen, Function(m) m.Contains("OTLG-Verkauf-Sommer"))
         ' summer and all-season OTLG rows are replaced, the winter rows stay

@@ -1,13 +1,6 @@
 <Collection("Programm")>
 Public Class PdfTests
 
-    Private Function PdfText(strPdf As String) As String
-        Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-enc UTF-8 """ & strPdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = System.Text.Encoding.UTF8})
-        Dim text = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return text
-    End Function
-
     <Fact>
     Public Sub Angebot_als_HTML_wird_PDF_mit_seinem_Text()
         Dim strHtml As String = Path.Combine(Path.GetTempPath(), "Angebot_Test.html")
@@ -19,7 +12,7 @@ Public Class PdfTests
         GetPDF_Angebot(strHtml, html)
 
         Dim strPdf As String = strHtml.Replace(".html", ".pdf")
-        Dim text As String = PdfText(strPdf)
+        Dim text As String = Programm.PdfText(strPdf)
         Assert.Contains("Sehr geehrter Herr Müller,", text)
         Assert.Contains("Fabrikat Michelin", text)
         Assert.Contains("Endbetrag 641,87 €", text)

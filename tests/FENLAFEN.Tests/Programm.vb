@@ -105,7 +105,15 @@ Friend Module Programm
 
     ''' <summary>A file of the program's folder, by the relative path that the program uses.</summary>
     Public Function Datei(relativerPfad As String) As String
-        Return Path.Combine(Ordner, relativerPfad.Replace("\", "/"))
+        Return Path.Combine(Ordner, relativerPfad.Replace("\", "/").TrimStart("/"c))
+    End Function
+
+    ''' <summary>The text of a PDF file (pdftotext, from Debian's poppler-utils).</summary>
+    Public Function PdfText(strPdf As String) As String
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-enc UTF-8 """ & strPdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = System.Text.Encoding.UTF8})
+        Dim text = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return text
     End Function
 
     ''' <summary>A CSV file for an import, from its lines, in the encoding the program reads.</summary>
