@@ -151,6 +151,47 @@ Public Class HauptfensterTests
             namen.Select(Function(n, i) New XElement(n, k(i)))))))).Save(Programm.Datei("Quellen\Mangel_Kunden_Reifen.xml"))
     End Sub
 
+    ''' <summary>
+    ''' A summer customer with Michelin Primacy 4 205/55 R16 91 V and a price list of tyres that fit
+    ''' or miss in one point each; then "erstellen" in the summer season. Returns the offered brands.
+    ''' </summary>
+    Private Function SommerAngebote() As String
+        Dim reifen = {"Hankook|Ventus|195|65|15|91|H|50,00|Winter", "Continental|PremiumContact 7|205|55|16|91|V|90,00|Sommer",
+                      "Goodyear|EfficientGrip 2|205|55|16|91|W|80,00|Sommer", "Michelin|Primacy 4|205|55|16|91|H|85,00|Sommer",
+                      "Continental|EcoContact 6|205|55|16|88|V|70,00|Sommer", "Goodyear|Eagle F1|205|60|16|91|V|60,00|Sommer",
+                      "Michelin|Alpin 6|205|55|16|91|V|95,00|Winter"}
+        Dim namen = {"Fabrikat", "Profil", "Br", "Ho", "Zo", "LD", "SP", "Netto", "Saison"}
+        Call New XDocument(New XElement("Reifen", reifen.Select(Function(r) New XElement("Reifenzeile",
+            namen.Select(Function(n, i) New XElement(n, r.Split("|"c)(i))).Concat({New XElement("RF"), New XElement("Kennzeichen", r.Replace("|", " ")),
+            New XElement("Quelle", "b4t"), New XElement("Link"), New XElement("Teilenummer", "T")}))))).Save(Programm.Datei("Quellen\Reifen_Liste.xml"))
+        MangelListe({"Sommer", "AB-S 1", "Michelin", "Primacy 4", "205/55R16 91V", "Nein", "4"})
+        If Directory.Exists(Programm.Datei("Angebote")) Then Directory.Delete(Programm.Datei("Angebote"), True)
+        Dim form = Programm.Hauptfenster(strSaison:="Sommer", intStufe:=1, bolGelieferteDaten:=False)
+        Oberflaeche.Ausführen(Sub()
+                                  form.smiAngeboteErstellen.PerformClick()
+                                  FENLAFEN.My.MyProject.Forms.frmAngebote.Close()
+                              End Sub)
+        Return Felder(Saisonangebote()(0), "Profil1", "Profil2", "Profil3")
+    End Function
+
+    <Fact>
+    Public Sub Angebote_passen_in_Größe_Saison_Last_und_Geschwindigkeit_nach_Favoritenrang()
+        Programm.GelieferteDaten()
+        ' not the H tyre (slower), the 88 (lower load), the 205/60 (other size) or the winter tyre
+        Assert.Equal("PremiumContact 7|EfficientGrip 2| - ", SommerAngebote())
+    End Sub
+
+    <Fact>
+    Public Sub Favoriten_Rang_und_Bad_Liste_bestimmen_die_Angebote()
+        Programm.GelieferteDaten()
+        Call New XDocument(New XElement("Reifenhersteller", New XElement("Favorit", New XElement("Hersteller", "Goodyear"), New XElement("Priorität", "1")),
+                                        New XElement("Favorit", New XElement("Hersteller", "Continental"), New XElement("Priorität", "2")))).Save(Programm.Datei("Konfig\KonfigHersteller.xml"))
+        Assert.Equal("EfficientGrip 2|PremiumContact 7| - ", SommerAngebote())
+
+        Call New XDocument(New XElement("Reifenhersteller", New XElement("Bad", New XElement("Hersteller", "Goodyear")))).Save(Programm.Datei("Konfig\KonfigBadListe.xml"))
+        Assert.Equal("PremiumContact 7| - | - ", SommerAngebote())
+    End Sub
+
     <Fact>
     Public Sub Mengengerüste_summieren_die_Stückzahl_und_exportieren_sie()
         Programm.GelieferteDaten()

@@ -13,6 +13,7 @@ Friend Module Programm
     Public Sub Vorbereiten()
         If m_bolVorbereitet Then Return
         If Directory.Exists(Ordner) Then Directory.Delete(Ordner, True)
+        m_bolVorbereitet = True
         GelieferteDaten()
         ' the stand-ins (stubs/) file what they did under Ablage in the working folder
         Environment.CurrentDirectory = Ordner
@@ -28,11 +29,11 @@ Friend Module Programm
                       g_bolAnsichtFürServiceBerater = True
                       ErstelleNutzerXML()
                   End Sub)
-        m_bolVorbereitet = True
     End Sub
 
     ''' <summary>The data that ships with the program, and no offers, imports or bad list.</summary>
     Public Sub GelieferteDaten()
+        Vorbereiten()
         For Each unterordner In {"Konfig", "Quellen"}
             Directory.CreateDirectory(Path.Combine(Ordner, unterordner))
             For Each strDatei In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, unterordner))
@@ -43,7 +44,7 @@ Friend Module Programm
         For Each strOrdner In {"Angebote", "Rohdaten", "Exporte"}
             If Directory.Exists(Datei(strOrdner)) Then Directory.Delete(Datei(strOrdner), True)
         Next
-        If m_bolVorbereitet Then Ausführen(Sub() SetAlleOrdner())
+        If g_strPfadTool IsNot Nothing Then Ausführen(Sub() SetAlleOrdner())
     End Sub
 
     ''' <summary>
@@ -55,6 +56,7 @@ Friend Module Programm
         If bolGelieferteDaten Then GelieferteDaten()
         Ausführen(Sub()
                       FENLAFEN.My.MyProject.Forms.frmMain.Dispose()
+                      SetAlleOrdner()
                       g_intNutzerStufe = intStufe
                       g_bolAnsichtFürServiceBerater = (intStufe = 0)
                       g_dsMangelKundenReifen = New DataSet
