@@ -32,7 +32,12 @@ Friend Module Oberflaeche
             m_Aufträge.Add(Sub()
                                Try
                                    aktion()
-                                   Application.DoEvents()
+                                   ' X11 answers a shown window later: pump until its Shown event has come
+                                   Dim ende As Date = Now.AddMilliseconds(200)
+                                   Do
+                                       Application.DoEvents()
+                                       Thread.Sleep(5)
+                                   Loop While Now < ende
                                Catch ex As Exception
                                    fehler = ex
                                End Try
