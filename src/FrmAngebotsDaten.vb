@@ -1108,6 +1108,15 @@ Public Class frmAngebotsDaten
     End Sub
 
     ''' <summary>
+    ''' Zeigt den Text der Serien-Mail als HTML-Datei im Webbrower an
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
+
+        GetVorschauText(Me.txtTextSerienMail)
+
+    End Sub
+
+    ''' <summary>
     ''' Erzeugt die Textvorschau als HTML-Seite und zeigt sie an
     ''' </summary>
     Private Sub GetVorschauText(ByVal TB As TextBox)

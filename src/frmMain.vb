@@ -452,8 +452,8 @@ Public Class frmMain
 
     Private Sub KontextMenuKundenSteuern()
 
-        ' The row is always taken from the season offer table by the position found in RowEnter.
-        m_drKundenReifen_Angebot = g_dsAngeboteKundenReifenFürSaison.Tables(0).Rows(m_intGewählterDatensatzKundenreifen)
+        ' The row is taken from the manual or the season offer table by the position found in RowEnter.
+        m_drKundenReifen_Angebot = If(ChkManuelleAngebote.Checked, g_dsAngeboteKundenReifenManuell, g_dsAngeboteKundenReifenFürSaison).Tables(0).Rows(m_intGewählterDatensatzKundenreifen)
 
         ' And binds tighter than Or, so actions are enabled when an offer file exists (not
         ' "offen") outside expert view, or whenever manual mode is on.

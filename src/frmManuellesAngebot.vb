@@ -1121,9 +1121,9 @@ Public Class frmManuellesAngebot
     ''' </summary>
     Private Sub CboReifenArt_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CboReifenArt.SelectedIndexChanged
         Call FelderZurücksetzen()
+        g_strSaison = CboReifenArt.Text
         If m_bolAuswahlZulassen = False Then Return
 
-        g_strSaison = CboReifenArt.Text
         txtSucheMatchCode.Select()
         Call GetReifenSuche_DGV_Anzeigen()
 

@@ -709,10 +709,10 @@ Module modAngebotsVorschauManuell
                 Select Case g_intAnzahlReifenDesKunden
                     Case 1
                         strHtmlInhalt &= "           <td>" & g_dblMontageKostenNettoEinenReifen.ToString("N2") & "</td>" & vbCrLf
-                        m_dblSumme2 = (m_dblEinzelbetragBetragNetto2 * g_intAnzahlReifenDesKunden) + g_dblMontageKostenNettoZweiReifen
+                        m_dblSumme2 = (m_dblEinzelbetragBetragNetto2 * g_intAnzahlReifenDesKunden) + g_dblMontageKostenNettoEinenReifen
                     Case 3
                         strHtmlInhalt &= "           <td>" & g_dblMontageKostenNettoDreiReifen.ToString("N2") & "</td>" & vbCrLf
-                        m_dblSumme2 = (m_dblEinzelbetragBetragNetto2 * g_intAnzahlReifenDesKunden) + g_dblMontageKostenNettoVierReifen
+                        m_dblSumme2 = (m_dblEinzelbetragBetragNetto2 * g_intAnzahlReifenDesKunden) + g_dblMontageKostenNettoDreiReifen
                 End Select
             End If
 
@@ -721,10 +721,10 @@ Module modAngebotsVorschauManuell
                 Select Case g_intAnzahlReifenDesKunden
                     Case 1
                         strHtmlInhalt &= "           <td>" & g_dblMontageKostenNettoEinenReifen.ToString("N2") & "</td>" & vbCrLf
-                        m_dblSumme3 = (m_dblEinzelbetragBetragNetto3 * g_intAnzahlReifenDesKunden) + g_dblMontageKostenNettoZweiReifen
+                        m_dblSumme3 = (m_dblEinzelbetragBetragNetto3 * g_intAnzahlReifenDesKunden) + g_dblMontageKostenNettoEinenReifen
                     Case 3
                         strHtmlInhalt &= "           <td>" & g_dblMontageKostenNettoDreiReifen.ToString("N2") & "</td>" & vbCrLf
-                        m_dblSumme3 = (m_dblEinzelbetragBetragNetto3 * g_intAnzahlReifenDesKunden) + g_dblMontageKostenNettoVierReifen
+                        m_dblSumme3 = (m_dblEinzelbetragBetragNetto3 * g_intAnzahlReifenDesKunden) + g_dblMontageKostenNettoDreiReifen
                 End Select
             End If
         End If

@@ -46,8 +46,9 @@ Namespace Outlook
                     mail.To.Add(strAn.Trim())
                 Next
                 If mail.To.Count = 0 Then mail.To.Add(mail.From)
+                ' read into memory: the program rewrites the offer files while the mail is open
                 For Each strDatei As String In Attachments.Dateien
-                    mail.Attachments.Add(New Attachment(strDatei))
+                    mail.Attachments.Add(New Attachment(New MemoryStream(File.ReadAllBytes(strDatei)), Path.GetFileName(strDatei)))
                 Next
                 ' The client writes the mail as an .eml file into a folder of its own, which is then
                 ' moved under the item's name.

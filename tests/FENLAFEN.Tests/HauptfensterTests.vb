@@ -144,13 +144,6 @@ Public Class HauptfensterTests
         Assert.Empty(Directory.GetFiles(strGanzjahr))
     End Sub
 
-    Private Sub MangelListe(ParamArray kunden()() As String)
-        Dim namen = {"Name", "Kennzeichen", "Marke", "Reifenmodell", "Dimension", "SEAL", "Stück"}
-        Call New XDocument(New XElement("Kunden", kunden.Select(Function(k) New XElement("Kundenzeile",
-            {"Anrede", "Titel", "Vorname", "Firma", "Mailadresse", "Straße", "PLZ", "Ort", "Lagerort", "Mangelbeschreibung"}.Select(Function(n) New XElement(n, "x")).Concat(
-            namen.Select(Function(n, i) New XElement(n, k(i)))))))).Save(Programm.Datei("Quellen\Mangel_Kunden_Reifen.xml"))
-    End Sub
-
     ''' <summary>
     ''' A summer customer with Michelin Primacy 4 205/55 R16 91 V and a price list of tyres that fit
     ''' or miss in one point each; then "erstellen" in the summer season. Returns the offered brands.
@@ -164,7 +157,7 @@ Public Class HauptfensterTests
         Call New XDocument(New XElement("Reifen", reifen.Select(Function(r) New XElement("Reifenzeile",
             namen.Select(Function(n, i) New XElement(n, r.Split("|"c)(i))).Concat({New XElement("RF"), New XElement("Kennzeichen", r.Replace("|", " ")),
             New XElement("Quelle", "b4t"), New XElement("Link"), New XElement("Teilenummer", "T")}))))).Save(Programm.Datei("Quellen\Reifen_Liste.xml"))
-        MangelListe({"Sommer", "AB-S 1", "Michelin", "Primacy 4", "205/55R16 91V", "Nein", "4"})
+        Programm.MangelListe({"Sommer", "AB-S 1", "Michelin", "Primacy 4", "205/55R16 91V", "Nein", "4"})
         If Directory.Exists(Programm.Datei("Angebote")) Then Directory.Delete(Programm.Datei("Angebote"), True)
         Dim form = Programm.Hauptfenster(strSaison:="Sommer", intStufe:=1, bolGelieferteDaten:=False)
         Oberflaeche.Ausführen(Sub()
@@ -195,7 +188,7 @@ Public Class HauptfensterTests
     <Fact>
     Public Sub Mengengerüste_summieren_die_Stückzahl_und_exportieren_sie()
         Programm.GelieferteDaten()
-        MangelListe({"A", "AB-A 1", "Continental", "TS 850", "205/55R16 91H", "Nein", "4"},
+        Programm.MangelListe({"A", "AB-A 1", "Continental", "TS 850", "205/55R16 91H", "Nein", "4"},
                     {"B", "AB-B 2", "Continental", "TS 860", "205/55ZR16 91H", "Nein", "2"},
                     {"C", "AB-C 3", "Michelin", "Alpin 6", "205/55R16 91H", "Nein", "4"},
                     {"D", "AB-D 4", "Michelin", "Alpin 6", "205/55R16 91H", "Ja", "1"})

@@ -110,6 +110,14 @@ Friend Module Programm
         Return Path.Combine(Ordner, relativerPfad.Replace("\", "/").TrimStart("/"c))
     End Function
 
+    ''' <summary>A defect list of customers given by name, plate, brand, model, size, seal and count.</summary>
+    Public Sub MangelListe(ParamArray kunden()() As String)
+        Dim namen = {"Name", "Kennzeichen", "Marke", "Reifenmodell", "Dimension", "SEAL", "Stück"}
+        Call New XDocument(New XElement("Kunden", kunden.Select(Function(k) New XElement("Kundenzeile",
+            {"Anrede", "Titel", "Vorname", "Firma", "Mailadresse", "Straße", "PLZ", "Ort", "Lagerort", "Mangelbeschreibung"}.Select(Function(n) New XElement(n, "x")).Concat(
+            namen.Select(Function(n, i) New XElement(n, k(i)))))))).Save(Programm.Datei("Quellen\Mangel_Kunden_Reifen.xml"))
+    End Sub
+
     ''' <summary>The text of a PDF file (pdftotext, from Debian's poppler-utils).</summary>
     Public Function PdfText(strPdf As String) As String
         Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-enc UTF-8 """ & strPdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = System.Text.Encoding.UTF8})
