@@ -39,7 +39,16 @@ Public Class ManuellTests
         Dim hauptfenster = Programm.Hauptfenster()
         Dim form = ManuellesAngebot(hauptfenster, "4")
         Dim strVorschau As String = File.ReadAllText(Programm.Datei("Angebote\Angebotsvorschau.html"))
-        Assert.Contains("WinterContact TS 870", strVorschau)
+        Assert.Contains("Alpin 6", strVorschau)
+        ' offer 2 is swapped for the third possible tyre
+        Oberflaeche.Ausführen(Sub()
+                                  form.OptAngebot2.Checked = True
+                                  form.DgvSucheProfil.CurrentCell = form.DgvSucheProfil.Rows(2).Cells(0)
+                                  Oberflaeche.Klicken(form.CmbAnzahlReifenAngebot2)
+                              End Sub)
+        strVorschau = File.ReadAllText(Programm.Datei("Angebote\Angebotsvorschau.html"))
+        Assert.DoesNotContain("Alpin 6", strVorschau)
+        Assert.Contains("UltraGrip 9+", strVorschau)
         Programm.Csv(Programm.Datei("Quellen\KundenStammCross.csv"), "Anrede;Nachname;Vorname;Strasse;Ort;Plz;Mail;Kennzeichen;Fahrgestellnr",
                      "Herr;Neumann;Kurt;Allee 5;Musterdorf;12345;kurt@kunde.example;AB-KN 42;WVW1")
         Dim bolGesperrt As Boolean
@@ -61,8 +70,8 @@ Public Class ManuellTests
         Dim angebot = Manuelle().Single()
         ' 4 tyres at 114.60 with the fitting for four and 19 % VAT
         Assert.Equal("1|Winter|205/55_R16_91_H|abkn42", angebot.Attribute("Datensatz").Value & "|" & angebot.Attribute("Key").Value.Replace(" ", "_"))
-        Assert.Equal("Neumann|Continental|WinterContact TS 870|4|458,40|47,87|602,46|AB-KN_42_Reifen-Angebot_Winter.pdf",
-                     Felder(angebot, "Name", "Fabrikat1", "Profil1", "Anzahl1", "Gesamt1", "Montage1", "Endbetrag1", "Angebot"))
+        Assert.Equal("Neumann|Continental|WinterContact TS 870|4|458,40|47,87|602,46|Goodyear|AB-KN_42_Reifen-Angebot_Winter.pdf",
+                     Felder(angebot, "Name", "Fabrikat1", "Profil1", "Anzahl1", "Gesamt1", "Montage1", "Endbetrag1", "Fabrikat2", "Angebot"))
         Dim strPdf As String = Programm.Datei(m_strManuell & "AB-KN_42_Reifen-Angebot_Winter.pdf")
         Assert.Contains("WinterContact TS 870", Programm.PdfText(strPdf))
         Assert.True(File.Exists(strPdf.Replace(".pdf", ".html")))
