@@ -117,6 +117,16 @@ Public Class ImportTests
         Return profile.Select(Function(p) $"Herrn;;Otto;{strName};{strName.ToLower()}@kunde.example;Weg 1;12345;Musterdorf;{strKennzeichen};{strLager};Continental;WinterContact TS 860;205/55 R16 91H;;{strDot};{p};{strModell};WVW{strKennzeichen}").ToArray()
     End Function
 
+    ''' <summary>FrmStart's menu Rohdaten > Mangel-Liste erstellen > Cross, for the source the licence sets.</summary>
+    Private Sub MangellisteAusCross(strQuelle As String)
+        Oberflaeche.Ausführen(Sub()
+                                  g_strQuelleDerEinlagerung = strQuelle
+                                  FENLAFEN.My.MyProject.Forms.FrmStart.Dispose()
+                                  FENLAFEN.My.MyProject.Forms.FrmStart.smiMangelListeErstellenCross.PerformClick()
+                              End Sub)
+        Oberflaeche.Formulare.Clear()
+    End Sub
+
     <Fact>
     Public Sub Cross_Export_wird_Mangelliste_mit_Stückzahl_je_Kunde()
         Programm.Starten()
@@ -129,12 +139,7 @@ Public Class ImportTests
         Oberflaeche.Eingaben.Enqueue("Winter")
         Oberflaeche.Antworten.Enqueue("No")
         Oberflaeche.Formulare("frmProfilDOT") = Sub(f) Oberflaeche.Klicken(DirectCast(f, FENLAFEN.frmProfilDOT).cmdÜbernehmen)
-        Oberflaeche.Ausführen(Sub()
-                                  g_strQuelleDerEinlagerung = "Cross"
-                                  FENLAFEN.My.MyProject.Forms.FrmStart.Dispose()
-                                  FENLAFEN.My.MyProject.Forms.FrmStart.smiMangelListeErstellenCross.PerformClick()
-                              End Sub)
-        Oberflaeche.Formulare.Clear()
+        MangellisteAusCross("Cross")
 
         ' the worn tyres (2.5 mm under the 3.0 mm chosen) and the old ones (DOT 2018) make the list, the good set not
         Assert.Equal({"Abgefahren|2|Profiltiefe|Nein|Herr", "Alt|4|Reifenalter|Ja|Herr"},
@@ -176,12 +181,7 @@ Public Class ImportTests
                                                     dialog.cboReifenalter.Text = "8"
                                                     Oberflaeche.Klicken(dialog.cmdÜbernehmen)
                                                 End Sub
-        Oberflaeche.Ausführen(Sub()
-                                  g_strQuelleDerEinlagerung = "CrossLorredex"
-                                  FENLAFEN.My.MyProject.Forms.FrmStart.Dispose()
-                                  FENLAFEN.My.MyProject.Forms.FrmStart.smiMangelListeErstellenCross.PerformClick()
-                              End Sub)
-        Oberflaeche.Formulare.Clear()
+        MangellisteAusCross("CrossLorredex")
 
         ' the tread over 4.0 mm is left out; the two tyres of one set become one line with both defects
         Assert.Equal({"Herr|Maier|Hans||2|VL: 2,5 mm DOT 01" & strJahr & "; VR: 3,0 mm DOT 0319|Ja", "Firma|||Korn Bäckerei|1|VL: 3,5 mm DOT 10" & strJahr & "|Nein"},
