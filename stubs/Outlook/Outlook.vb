@@ -8,7 +8,7 @@ Imports System.Runtime.InteropServices
 
 Namespace Outlook
 
-    <ComVisible(True), ProgId("Outlook.Application")>
+    <ProgId("Outlook.Application")>
     Public Class Application
 
         ''' <summary>0 (olMailItem) is the only kind that FENLAFEN creates.</summary>
