@@ -260,9 +260,9 @@ Module modReifen
                                 dblNetto = dblNetto
                                 '---HIER soll nun alles ineinander greifen 
                                 dr1 = dtLZ.NewRow
-                                ' ID is the index of the source row, which ties entries in every
+                                ' ID is the number of the source row, counted from 1, which ties entries in every
                                 ' result table back to the same imported row.
-                                dr1("ID") = i
+                                dr1("ID") = i + 1
                                 dr1("Saison") = .Rows(i).Item("Saison")
                                 dr1("Fabrikat") = .Rows(i).Item("Fabrikat")
                                 Dim strProfilEintrag As String = .Rows(i).Item("Profil")
@@ -404,7 +404,7 @@ Module modReifen
                                 ' Display row for the offer screen. Its fields are recomputed from
                                 ' the source row rather than copied from dr1, except Dimension and
                                 ' RF.
-                                dr2("ID") = i
+                                dr2("ID") = i + 1
                                 dr2("Fabrikat") = .Rows(i).Item("Fabrikat")
                                 dr2("Profil") = .Rows(i).Item("Profil")
                                 ' Dimension and RF are taken from dr1, so both season tables show
@@ -500,7 +500,7 @@ Module modReifen
                                 ' Saison is written as the literal "Ganzjahr" instead of being
                                 ' copied from the source row.
                                 drGanzjahr = dtListeGanzjahr.NewRow
-                                drGanzjahr("ID") = i
+                                drGanzjahr("ID") = i + 1
                                 drGanzjahr("Saison") = "Ganzjahr"
                                 drGanzjahr("Fabrikat") = .Rows(i).Item("Fabrikat")
                                 Dim strProfilEintrag As String = .Rows(i).Item("Profil")

@@ -82,6 +82,21 @@ Public Class HauptfensterTests
     End Sub
 
     <Fact>
+    Public Sub Die_erste_Zeile_der_Reifenliste_wird_angeboten()
+        Programm.GelieferteDaten()
+        ' without the shipped first row, the favourite-1 winter tyre stands first in the list
+        Dim liste = XDocument.Load(Programm.Datei("Quellen\Reifen_Liste.xml"))
+        liste.Root.Elements("Reifenzeile").First().Remove()
+        liste.Save(Programm.Datei("Quellen\Reifen_Liste.xml"))
+        Dim form = Programm.Hauptfenster(intStufe:=1, bolGelieferteDaten:=False)
+        Oberflaeche.Ausführen(Sub()
+                                  form.smiAngeboteErstellen.PerformClick()
+                                  FENLAFEN.My.MyProject.Forms.frmAngebote.Close()
+                              End Sub)
+        Assert.Equal("Continental|WinterContact TS 870|Michelin|Goodyear", Felder(Saisonangebote()(0), "Fabrikat1", "Profil1", "Fabrikat2", "Fabrikat3"))
+    End Sub
+
+    <Fact>
     Public Sub Erzielbarer_Umsatz_ist_die_Summe_der_Angebote()
         Dim form = Programm.Hauptfenster(intStufe:=1)
         Dim umsatz As String() = Nothing
