@@ -341,7 +341,7 @@ Friend Module modRohdaten_OTLG
                 New XElement("Br", dataRow.Item("Br").ToString),
                 New XElement("Ho", dataRow.Item("Ho").ToString),
                 New XElement("Zo", dataRow.Item("Zo").ToString),
-                New XElement("RF"),
+                New XElement("RF", dataRow.Item("RF").ToString),
                 New XElement("LD", dataRow.Item("LD").ToString),
                 New XElement("SP", dataRow.Item("SP").ToString),
                 New XElement("Kennzeichen", dataRow.Item("Kennzeichen").ToString),

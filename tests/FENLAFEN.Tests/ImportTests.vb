@@ -82,18 +82,20 @@ Public Class ImportTests
         Programm.Csv(Programm.Datei("Rohdaten\otlg.csv"), OTLG_KOPF,
                      "5Q0601;Continental;WinterContact TS 870;205;55;16;;91;H;205/55 R16 91H;10 WI;https://eprel.example/5Q0601;4;Stk;150,00;98,40;",
                      "5Q0602;Dunlop;Winter Sport 5;205;55;16;;91;H;Notrad;11 NOT;;1;Stk;90,00;60,00;",
-                     "5Q0603;BFGoodrich;All-Terrain;235;75;15;;104;S;Gelände;40 OFF;;1;Stk;190,00;140,00;")
+                     "5Q0603;BFGoodrich;All-Terrain;235;75;15;;104;S;Gelände;40 OFF;;1;Stk;190,00;140,00;",
+                     "5Q0604;Continental;VanContact Winter;205;65;16;C;107;T;205/65 R16C 107T;10 WI;;4;Stk;160,00;120,00;")
         PreislisteEinlesen("Yes", "Yes")
 
         Assert.Contains(Oberflaeche.Meldungen, Function(m) m.Contains("OTLG-Einkauf-Winter"))
         Dim zeilen = Reifenzeilen()
-        Assert.Equal({"AltSommer", "Händler", "Continental"}, zeilen.Select(Function(z) z.Element("Fabrikat").Value))
+        ' into the existing list, with the van tyre's C
+        Assert.Equal({"AltSommer|", "Händler|", "Continental|", "Continental|C"}, zeilen.Select(Function(z) z.Element("Fabrikat").Value & "|" & z.Element("RF").Value))
         Assert.Equal("98,40|Winter|OTLG|https://eprel.example/5Q0601", String.Join("|", {"Netto", "Saison", "Quelle", "Link"}.Select(Function(n) zeilen(2).Element(n).Value)))
         Assert.False(File.Exists(Programm.Datei("Rohdaten\otlg.csv")))
 
         ' the next start offers it at its list price: the OTLG list holds sales prices (FrmStart's default)
         Programm.Starten(bolGelieferteDaten:=False)
-        Assert.Equal(98.4, CDbl(g_dsReifenListe_Saison.Tables(0).Select("Fabrikat = 'Continental'").Single()("Netto")), 2)
+        Assert.Equal(98.4, CDbl(g_dsReifenListe_Saison.Tables(0).Select("Profil = 'WinterContact TS 870'").Single()("Netto")), 2)
     End Sub
 
     <Fact>
