@@ -14,6 +14,10 @@ Friend Module Programm
         If m_bolVorbereitet Then Return
         If Directory.Exists(Ordner) Then Directory.Delete(Ordner, True)
         m_bolVorbereitet = True
+        ' the program's folder holds what the build put beside FENLAFEN.exe, as with the README's start
+        For Each strDatei In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
+            File.Copy(strDatei, Path.Combine(Directory.CreateDirectory(Ordner).FullName, Path.GetFileName(strDatei)))
+        Next
         GelieferteDaten()
         ' the stand-ins (stubs/) file what they did under Ablage in the working folder
         Environment.CurrentDirectory = Ordner
