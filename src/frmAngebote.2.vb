@@ -38,14 +38,15 @@ Partial Public Class frmAngebote
 
     End Sub
     ''' <summary>
-    ''' m_intKundenID is used as a row position in the first table, not looked up as a key, so it
-    ''' must lie between 0 and Rows.Count - 1 or the indexer throws. A DBNull in the Angebot column
+    ''' m_intKundenID is used as a row position in the first table of the current mode, as in
+    ''' GetKundenAngebot, not looked up as a key, so it must lie between 0 and Rows.Count - 1 or
+    ''' the indexer throws. A DBNull in the Angebot column
     ''' makes CStr throw as well.
     ''' </summary>
     Private Sub KontextMenuAngebotSteuern()
 
         'Context Menüstreifen Statuswort je nach Status festlegen
-        m_drKundenAngebot = g_dsAngeboteKundenReifenFürSaison.Tables(0).Rows(m_intKundenID)
+        m_drKundenAngebot = If(m_bolGanzjahr, g_dsAngeboteKundenReifenFürGanzjahr, g_dsAngeboteKundenReifenFürSaison).Tables(0).Rows(m_intKundenID)
 
         ' Show, print and send are enabled for every status text except exactly "offen", which
         ' disables all three together.

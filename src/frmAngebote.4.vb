@@ -411,7 +411,7 @@ Partial Public Class frmAngebote
     End Sub
 
     Private Sub smiAngebotDrucken_Click(sender As Object, e As EventArgs) Handles smiAngebotDrucken.Click
-        Dim strDateiname As String = g_strPfadTool & "\Angebote\" & DateTime.Now.ToString("yyyy") & "\" & g_strSaison & "_" & DateTime.Now.ToString("yy") & "\" & CStr(m_drKundenAngebot.Item("Angebot"))
+        Dim strDateiname As String = g_strPfadTool & "\Angebote\" & DateTime.Now.ToString("yyyy") & "\" & If(m_bolGanzjahr, "Ganzjahr_" & DateTime.Now.ToString("yy") & "\" & m_strTempSaison & "felge\", g_strSaison & "_" & DateTime.Now.ToString("yy") & "\") & CStr(m_drKundenAngebot.Item("Angebot"))
         PdfDrucken(strDateiname)
     End Sub
 

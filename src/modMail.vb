@@ -17,7 +17,7 @@ Module modMail
         ' offer. With strSaison "Winter" and bolGanzjahr set, the path is
         ' g_strPfadTool\Angebote\<yyyy>\Ganzjahr_<yy>\Winterfelge\ plus the Angebot column.
         If strSaison <> "" Then
-            SetAngebotJeKundeHTML(intKundenID, False, g_strSaison)
+            SetAngebotJeKundeHTML(intKundenID, bolGanzjahr, strSaison)
             If bolGanzjahr Then
                 m_drKundenReifen_Angebot = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKundenID)
                 strAngebotPfad = g_strPfadTool & "\Angebote\" & DateTime.Now.ToString("yyyy") & "\Ganzjahr_" & DateTime.Now.ToString("yy") & "\" & strSaison & "felge\" & CStr(m_drKundenReifen_Angebot.Item("Angebot"))

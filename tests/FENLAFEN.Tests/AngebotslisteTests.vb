@@ -74,10 +74,13 @@ Public Class AngebotslisteTests
     Public Sub Ein_Angebot_erstellen_anzeigen_drucken_versenden_auch_ganzjährig()
         Dim liste = Angebotsliste()
         Dim strSaisonPdf As String = Programm.Datei(m_strJahr & "Winter_" & Now.ToString("yy") & "\AB-ES_77_Reifen-Angebot.pdf")
-        Dim strGanzjahrPdf As String = Programm.Datei(m_strJahr & "Ganzjahr_" & Now.ToString("yy") & "\Winterfelge\AB-ES_77_Reifen-Angebot.pdf")
+        Dim strGanzjahr As String = Programm.Datei(m_strJahr & "Ganzjahr_" & Now.ToString("yy"))
+        Dim strGanzjahrPdf As String = Path.Combine(strGanzjahr, "Winterfelge", "AB-HM_123_Reifen-Angebot.pdf")
         Dim intGeöffnet As Integer = Programm.Geöffnet(0).Length
         File.Delete(Programm.Datei("Ablage\Drucker\AB-ES_77_Reifen-Angebot.pdf"))
+        File.Delete(Programm.Datei("Ablage\Drucker\AB-HM_123_Reifen-Angebot.pdf"))
         Dim intEntwürfe As Integer = If(Directory.Exists(Programm.Datei("Ablage\Outlook\Entwürfe")), Directory.GetFiles(Programm.Datei("Ablage\Outlook\Entwürfe")).Length, 0)
+        Dim menü As New List(Of Boolean)
         Oberflaeche.Ausführen(Sub()
                                   ' each action that saves reloads the list, which enters the first row: the customer is chosen again
                                   ZeileWählen(liste.dgvKundenListe, 1)
@@ -86,22 +89,29 @@ Public Class AngebotslisteTests
                                   liste.smiAngebotAnzeigen.PerformClick()
                                   liste.smiAngebotDrucken.PerformClick()
                                   liste.smiAngebotVersenden.PerformClick()
+                                  ' all-season: the first customer, whose season offer is still "offen"
                                   liste.optGanzjahr.Checked = True
                                   Oberflaeche.Klicken(liste.optGanzjahr)
-                                  ZeileWählen(liste.dgvKundenListe, 1)
                                   liste.smiAngebotErstellen.PerformClick()
-                                  ZeileWählen(liste.dgvKundenListe, 1)
+                                  menü.AddRange({liste.smiAngebotAnzeigen.Enabled, liste.smiAngebotDrucken.Enabled, liste.smiAngebotVersenden.Enabled})
                                   liste.smiAngebotAnzeigen.PerformClick()
+                                  liste.smiAngebotDrucken.PerformClick()
+                                  liste.smiAngebotVersenden.PerformClick()
                                   liste.Close()
                               End Sub)
         Assert.Contains("Pilot Alpin 5", Programm.PdfText(strSaisonPdf))
-        Assert.Contains("Vector 4Seasons Gen-3", Programm.PdfText(strGanzjahrPdf))
+        Assert.Equal({True, True, True}, menü)
         Assert.Equal({"Acrobat" & vbTab & strSaisonPdf, "Acrobat" & vbTab & strGanzjahrPdf}, Programm.Geöffnet(intGeöffnet + 2).Skip(intGeöffnet))
         Assert.True(File.Exists(Programm.Datei("Ablage\Drucker\AB-ES_77_Reifen-Angebot.pdf")))
-        Dim entwürfe = Directory.GetFiles(Programm.Datei("Ablage\Outlook\Entwürfe"))
-        Assert.Equal(intEntwürfe + 1, entwürfe.Length)
-        Assert.Contains("To: eva.schulz@kunde.example", File.ReadAllText(entwürfe.OrderBy(Function(f) f).Last()))
-        Assert.Equal("AB-ES_77_Reifen-Angebot.pdf", Angebote(m_strJahr & "Ganzjahr_" & Now.ToString("yy") & "\Winterfelge\Mailing_Kunden_Reifen_Ganzjahr_" & Now.ToString("yy") & ".xml", 1, "Angebot"))
+        Assert.Contains("AllSeasonContact 2", Programm.PdfText(Programm.Datei("Ablage\Drucker\AB-HM_123_Reifen-Angebot.pdf")))
+        Dim entwürfe = Directory.GetFiles(Programm.Datei("Ablage\Outlook\Entwürfe")).OrderBy(Function(f) f).ToArray()
+        Assert.Equal(intEntwürfe + 2, entwürfe.Length)
+        Assert.Contains("To: eva.schulz@kunde.example", File.ReadAllText(entwürfe(entwürfe.Length - 2)))
+        Assert.Contains("filename=AB-HM_123_Reifen-Angebot.pdf", File.ReadAllText(entwürfe.Last()))
+        ' the season offer of the all-season customer is neither written nor marked
+        Assert.Empty(Directory.GetFiles(strGanzjahr))
+        Assert.Equal("offen|AB-HM_123_Reifen-Angebot.pdf", Angebote(m_strJahr & "Winter_" & Now.ToString("yy") & "\Mailing_Kunden_Reifen_Winter_" & Now.ToString("yy") & ".xml", 0, "Angebot") & "|" &
+                     Angebote(m_strJahr & "Ganzjahr_" & Now.ToString("yy") & "\Winterfelge\Mailing_Kunden_Reifen_Ganzjahr_" & Now.ToString("yy") & ".xml", 0, "Angebot"))
     End Sub
 
     <Fact>
