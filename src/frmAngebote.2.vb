@@ -38,10 +38,9 @@ Partial Public Class frmAngebote
 
     End Sub
     ''' <summary>
-    ''' m_intKundenID is used as a row position in the first table of the current mode, as in
-    ''' GetKundenAngebot, not looked up as a key, so it must lie between 0 and Rows.Count - 1 or
-    ''' the indexer throws. A DBNull in the Angebot column
-    ''' makes CStr throw as well.
+    ''' m_intKundenID is used as a row position in the first table of the current mode (as in
+    ''' GetKundenAngebot), not looked up as a key, so it must lie between 0 and Rows.Count - 1 or
+    ''' the indexer throws. A DBNull in the Angebot column makes CStr throw as well.
     ''' </summary>
     Private Sub KontextMenuAngebotSteuern()
 

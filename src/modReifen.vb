@@ -260,8 +260,8 @@ Module modReifen
                                 dblNetto = dblNetto
                                 '---HIER soll nun alles ineinander greifen 
                                 dr1 = dtLZ.NewRow
-                                ' ID is the number of the source row, counted from 1, which ties entries in every
-                                ' result table back to the same imported row.
+                                ' ID is the number of the source row, counted from 1, which ties
+                                ' entries in every result table back to the same imported row.
                                 dr1("ID") = i + 1
                                 dr1("Saison") = .Rows(i).Item("Saison")
                                 dr1("Fabrikat") = .Rows(i).Item("Fabrikat")
