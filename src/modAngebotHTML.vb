@@ -796,10 +796,11 @@ Module modAngebotHTML
         strTabelle = strTabelle & "       <tr>" & vbNewLine
         strTabelle = strTabelle & "           <td>" & "Einzelpreis" & "</td>" & vbNewLine
         ' Unit price is the only value converted. CDbl and then 'N2' give two decimals and group
-        ' separators in the current culture; 1234.5 becomes '1.234,50' under German settings.
-        strTabelle = strTabelle & "           <td style=""text-align: right;"">" & CDbl(m_drKundenReifen_Angebot.Item("Einzelpreis1")).ToString("N2") & "</td>" & vbNewLine
-        If m_bytAnzahlAngeboteProKunde > 1 Then strTabelle = strTabelle & "           <td style=""text-align: right;"">" & CDbl(m_drKundenReifen_Angebot.Item("Einzelpreis2")).ToString("N2") & "</td>" & vbNewLine
-        If m_bytAnzahlAngeboteProKunde > 2 Then strTabelle = strTabelle & "           <td style=""text-align: right;"">" & CDbl(m_drKundenReifen_Angebot.Item("Einzelpreis3")).ToString("N2") & "</td>" & vbNewLine
+        ' separators in the current culture; 1234.5 becomes '1.234,50' under German settings. An
+        ' emptied slot keeps its stored ' - '.
+        strTabelle = strTabelle & "           <td style=""text-align: right;"">" & If(CStr(m_drKundenReifen_Angebot.Item("Einzelpreis1")) = " - ", " - ", CDbl(m_drKundenReifen_Angebot.Item("Einzelpreis1")).ToString("N2")) & "</td>" & vbNewLine
+        If m_bytAnzahlAngeboteProKunde > 1 Then strTabelle = strTabelle & "           <td style=""text-align: right;"">" & If(CStr(m_drKundenReifen_Angebot.Item("Einzelpreis2")) = " - ", " - ", CDbl(m_drKundenReifen_Angebot.Item("Einzelpreis2")).ToString("N2")) & "</td>" & vbNewLine
+        If m_bytAnzahlAngeboteProKunde > 2 Then strTabelle = strTabelle & "           <td style=""text-align: right;"">" & If(CStr(m_drKundenReifen_Angebot.Item("Einzelpreis3")) = " - ", " - ", CDbl(m_drKundenReifen_Angebot.Item("Einzelpreis3")).ToString("N2")) & "</td>" & vbNewLine
         strTabelle = strTabelle & "       </tr>" & vbNewLine
         strTabelle = strTabelle & "       <tr>" & vbNewLine
         strTabelle = strTabelle & "           <td>" & "Anzahl" & "</td>" & vbNewLine

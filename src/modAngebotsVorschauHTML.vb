@@ -646,8 +646,8 @@ Module modAngebotsVorschauHTML
     ''' Builds the same comparison layout as the computed table, but takes every offer value from
     ''' the customer row: columns such as Fabrikat1, Anzahl2 or Endbetrag3 hold the values for offer
     ''' one, two or three. Nothing is calculated here, and the module's amount fields are not
-    ''' touched. Only the unit prices are converted with CDbl and formatted as "N2". Gesamt,
-    ''' Montage, Summe, MwSt and Endbetrag appear exactly as stored.
+    ''' touched. Only the unit prices are converted with CDbl and formatted as "N2", except the ' - '
+    ''' of an emptied slot. Gesamt, Montage, Summe, MwSt and Endbetrag appear exactly as stored.
     ''' </summary>
     Private Function GetTabelleKundenangeboteAusExport() As String
         '*** Tabelle -------------------------------------------
@@ -722,11 +722,11 @@ Module modAngebotsVorschauHTML
         strText = strText & "       <tr>" & vbCrLf
         strText = strText & "           <td>Einzelpreis</td>" & vbCrLf
         strText = strText & "           <td></td>" & vbCrLf
-        ' CDbl requires a numeric value in each Einzelpreis column that is shown. The number of
-        ' columns shown is set by g_bytAnzahlAngeboteProKunde, not by which columns are filled.
-        strText = strText & "           <td>" & CDbl(m_drKundenReifen("Einzelpreis1")).ToString("N2") & "</td>" & vbCrLf
-        If g_bytAnzahlAngeboteProKunde > 1 Then strText = strText & "           <td>" & CDbl(m_drKundenReifen("Einzelpreis2")).ToString("N2") & "</td>" & vbCrLf
-        If g_bytAnzahlAngeboteProKunde > 2 Then strText = strText & "           <td>" & CDbl(m_drKundenReifen("Einzelpreis3")).ToString("N2") & "</td>" & vbCrLf
+        ' The number of columns shown is set by g_bytAnzahlAngeboteProKunde, not by which columns
+        ' are filled. An emptied slot shows its stored ' - ' like its other cells.
+        strText = strText & "           <td>" & If(CStr(m_drKundenReifen("Einzelpreis1")) = " - ", " - ", CDbl(m_drKundenReifen("Einzelpreis1")).ToString("N2")) & "</td>" & vbCrLf
+        If g_bytAnzahlAngeboteProKunde > 1 Then strText = strText & "           <td>" & If(CStr(m_drKundenReifen("Einzelpreis2")) = " - ", " - ", CDbl(m_drKundenReifen("Einzelpreis2")).ToString("N2")) & "</td>" & vbCrLf
+        If g_bytAnzahlAngeboteProKunde > 2 Then strText = strText & "           <td>" & If(CStr(m_drKundenReifen("Einzelpreis3")) = " - ", " - ", CDbl(m_drKundenReifen("Einzelpreis3")).ToString("N2")) & "</td>" & vbCrLf
         strText = strText & "       </tr>" & vbCrLf
 
 

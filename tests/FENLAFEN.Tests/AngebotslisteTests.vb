@@ -115,6 +115,26 @@ Public Class AngebotslisteTests
     End Sub
 
     <Fact>
+    Public Sub Ein_geleerter_Angebotsplatz_wird_als_Strich_gezeigt()
+        Dim liste = Angebotsliste()
+        Dim strHtml As String = Programm.Datei(m_strJahr & "Winter_" & Now.ToString("yy") & "\AB-HM_123_Reifen-Angebot.html")
+        Dim bolHauptfenster As Boolean
+        Oberflaeche.Ausführen(Sub()
+                                  ZeileWählen(liste.dgvKundenListe, 0)
+                                  Oberflaeche.Klicken(liste.cmdÄndern2)
+                                  ZeileWählen(liste.dgvKundenListe, 0)
+                                  liste.smiAngebotErstellen.PerformClick()
+                                  liste.Close()
+                                  bolHauptfenster = FENLAFEN.My.MyProject.Forms.frmMain.Visible
+                              End Sub)
+        ' slot 2 shows its stored " - " beside the prices of slots 1 and 3, in the offer and in frmMain's preview
+        Assert.Matches("<td style=""text-align: right;"">[0-9,.]+</td>\s*<td style=""text-align: right;""> - </td>\s*<td style=""text-align: right;"">[0-9,.]+</td>", File.ReadAllText(strHtml))
+        Assert.True(File.Exists(Path.ChangeExtension(strHtml, "pdf")))
+        Assert.True(bolHauptfenster)
+        Assert.Matches("<td>[0-9,.]+</td>\s*<td> - </td>\s*<td>[0-9,.]+</td>", File.ReadAllText(Programm.Datei("Angebote\Angebotsvorschau.html")))
+    End Sub
+
+    <Fact>
     Public Sub Alle_Angebote_erstellen_drucken_und_versenden()
         Dim liste = Angebotsliste()
         Dim strOrdner As String = Programm.Datei(m_strJahr & "Winter_" & Now.ToString("yy"))
