@@ -134,9 +134,13 @@ Public Class frmAngebotsDaten
 
                 ' Saved here because clicking the insert button already moved focus away, so the
                 ' box's LostFocus save ran before the insert and stored the old text. For
-                ' txtBetreffAnAutohaus this path writes the text as shown, without the
-                ' space-to-%20 replacement its LostFocus handler applies.
-                SetNutzerDatenXML(.Name.Substring(3), .Text)
+                ' txtBetreffAnAutohaus this path applies the same space-to-%20 replacement
+                ' its LostFocus handler applies.
+                If Me.m_tbGewählteTextbox Is Me.txtBetreffAnAutohaus Then
+                    SetNutzerDatenXML(.Name.Substring(3), Replace(.Text, " ", "%20"))
+                Else
+                    SetNutzerDatenXML(.Name.Substring(3), .Text)
+                End If
 
             End With
 
