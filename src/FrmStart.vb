@@ -181,9 +181,9 @@ Public Class FrmStart
                             "XML-Datei (Hersteller-Favoriten) erstellen",
                             MessageBoxButtons.OK,
                             MessageBoxIcon.Exclamation)
-            ' Show is non-modal, so Shown continues at once. In this branch
-            ' g_DSetHerstellerFavoriten is not filled from the XML.
-            frmKonfHersteller.Show()
+            ' ShowDialog waits until a favourite is stored; closing the dialog hands its dataset
+            ' to g_DSetHerstellerFavoriten.
+            frmKonfHersteller.ShowDialog()
         Else
             g_DSetHerstellerFavoriten.ReadXml(g_strPfadTool & "\Konfig\KonfigHersteller.xml")
         End If
@@ -446,14 +446,14 @@ Public Class FrmStart
     Private Sub chkOTLG_ListeVorhanden_CheckedChanged(sender As Object, e As EventArgs) Handles chkOTLG_ListeVorhanden.CheckedChanged
 
         If chkOTLG_ListeVorhanden.Checked Then
+            ' This handler is the only place in this class that sets this flag. Until the checkbox
+            ' has changed once, the radio handlers act on whatever value the flag already holds.
+            g_bolOTLG_Liste_Vorhanden = True
+
             rbtOTLG_EK.Enabled = True
             rbtOTLG_VK.Checked = True 'als voreinstellung zu VK, da wird verhindert das beidseitig nicht angehakt ist.
             rbtOTLG_VK.Enabled = True
             lblAufschlagBis.Text = "Aufschlag bis (- ohne OTLG -):" 'als voreinstellung zu VK, lieber zu viel anzeigen als zu wenig.
-
-            ' This handler is the only place in this class that sets this flag. Until the checkbox
-            ' has changed once, the radio handlers act on whatever value the flag already holds.
-            g_bolOTLG_Liste_Vorhanden = True
 
         Else
 

@@ -93,7 +93,14 @@ Public Class ImportTests
         Assert.Equal("98,40|Winter|OTLG|https://eprel.example/5Q0601", String.Join("|", {"Netto", "Saison", "Quelle", "Link"}.Select(Function(n) zeilen(2).Element(n).Value)))
         Assert.False(File.Exists(Programm.Datei("Rohdaten\otlg.csv")))
 
-        ' the next start offers it at its list price: the OTLG list holds sales prices (FrmStart's default)
+        ' the next start offers it at its list price: the OTLG list holds sales prices (FrmStart's default,
+        ' also after the purchase-price option and then the OTLG box were unticked and the box ticked again)
+        Oberflaeche.Ausführen(Sub()
+                                  Dim start = FENLAFEN.My.MyProject.Forms.FrmStart
+                                  start.rbtOTLG_EK.Checked = True
+                                  start.chkOTLG_ListeVorhanden.Checked = False
+                                  start.chkOTLG_ListeVorhanden.Checked = True
+                              End Sub)
         Programm.Starten(bolGelieferteDaten:=False)
         Assert.Equal(98.4, CDbl(g_dsReifenListe_Saison.Tables(0).Select("Profil = 'WinterContact TS 870'").Single()("Netto")), 2)
     End Sub
