@@ -165,9 +165,10 @@ Public Class PdfDrucker
 
         Dim druckProzess As Process = Process.Start(startInfo)
 
-        ' A Nothing result is raised as an exception, which ends the run in the caller.
+        ' A Nothing result means an already running program took the request. The caller's queue
+        ' watch decides whether a job arrived.
         If druckProzess Is Nothing Then
-            Throw New Exception("Der Druckvorgang konnte nicht gestartet werden.")
+            Exit Sub
         End If
 
         ' This only frees the process handle. The started program keeps running.
