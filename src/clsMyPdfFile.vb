@@ -79,4 +79,12 @@ Public Class clsMyPdfFile
 
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            Me.LogoFont.Dispose()
+            Me.BodyFont.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
 End Class
