@@ -56,7 +56,7 @@ Public Class frmAngebotAngebotMenüMail
                     ' Von and Bis are 1-based row positions, not key values: Von 3 and Bis 5 visit
                     ' rows 2, 3 and 4. Rows without an address inside the span are skipped but
                     ' still use up a position.
-                    For i As Integer = CInt(nudSendenVonDatensätzt.Value - 1) To .Rows.Count - 1
+                    For i As Integer = CInt(nudSendenVonDatensätzt.Value - 1) To Math.Min(CInt(nudSendenBisDatensätzt.Value) - 1, .Rows.Count - 1)
                         drSaison = .Rows(i)
 
                         If drSaison.Item("Mailadresse").ToString <> "" Then
