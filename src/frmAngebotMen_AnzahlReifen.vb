@@ -7,6 +7,7 @@ Imports System.Windows.Forms.VisualStyles.VisualStyleElement.TextBox
 Public Class frmAngebotMenüAnzahlReifen
     Private m_intKunden_ID As Integer
     Private m_strAnzahlReifen As String
+    Private m_strAnzahlReifenAktuell As String
 
     Public Overloads Sub Show(strAnzahlReifen As String, intKunden_ID As Integer)
         MyBase.Show()
@@ -15,6 +16,7 @@ Public Class frmAngebotMenüAnzahlReifen
         frmAngebote.Enabled = False
         gbAktuelleAnzahlReifen.Text = "Reifenanzahl aktuell: " + strAnzahlReifen
         m_strAnzahlReifen = strAnzahlReifen
+        m_strAnzahlReifenAktuell = strAnzahlReifen
         LadeCboStückzahl()
         cmdStückzahlReifenÄndern.Text = "Stückzahl Reifen auf " + m_strAnzahlReifen + " ändern"
         cmdStückzahlReifenÄndern.Enabled = False
@@ -35,9 +37,9 @@ Public Class frmAngebotMenüAnzahlReifen
 
     Private Sub cboSucheStückZahlReifen_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboSucheStückZahlReifen.SelectedIndexChanged
         cmdStückzahlReifenÄndern.Text = "Stückzahl Reifen auf " + cboSucheStückZahlReifen.Text + " ändern"
-        ' m_strAnzahlReifen is overwritten on every selection. The comparison is therefore against
-        ' the previous selection, and the click handler uses the last chosen value.
-        If cboSucheStückZahlReifen.Text <> m_strAnzahlReifen Then
+        ' m_strAnzahlReifen is overwritten on every selection. The comparison is against the count
+        ' the dialog was opened with, and the click handler uses the last chosen value.
+        If cboSucheStückZahlReifen.Text <> m_strAnzahlReifenAktuell Then
             cmdStückzahlReifenÄndern.Enabled = True
         Else
             cmdStückzahlReifenÄndern.Enabled = False
