@@ -143,7 +143,7 @@ Public Class frmBadList
                 .Columns(0).Width = 140
             End With
         Catch ex As Exception
-            Exit Sub
+            GetFehlermeldung(m_strModulName, ex.ToString)
         End Try
     End Sub
 #End Region
