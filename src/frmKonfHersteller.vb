@@ -88,13 +88,13 @@ Public Class frmKonfHersteller
                 End If
             End With
 
-            ' A favourite counts as already present when its name occurs anywhere inside the
-            ' clicked name, ignoring case. For example, clicking "Michelin" when "michelin" is
+            ' A favourite counts as already present when its name equals the clicked name,
+            ' ignoring case. For example, clicking "Michelin" when "michelin" is
             ' stored sets bolExists and stops the add.
             With m_DSetHerstellerFavoriten.Tables(0)
                 For intZeile = 0 To .Rows.Count - 1
                     If Not bolExists Then
-                        If InStr(LCase(m_strHersteller), LCase(.Rows(intZeile).Item("Hersteller"))) Then bolExists = True
+                        If LCase(m_strHersteller) = LCase(.Rows(intZeile).Item("Hersteller")) Then bolExists = True
                     End If
                 Next
             End With
@@ -142,10 +142,10 @@ Public Class frmKonfHersteller
         Try
             With dgvHerstellerFavoriten
                 If e.RowIndex >= 0 And e.ColumnIndex >= 0 Then
-                    m_strHersteller = .Rows(e.RowIndex).Cells(e.ColumnIndex).Value
-                    ' Reads the cell to the right of the clicked one as the priority. Together
+                    m_strHersteller = .Rows(e.RowIndex).Cells("Hersteller").Value
+                    ' Reads the priority cell of the clicked row. Together
                     ' with the name it forms the primary key that the removal filter matches.
-                    m_intPriorität = .Rows(e.RowIndex).Cells(e.ColumnIndex + 1).Value
+                    m_intPriorität = .Rows(e.RowIndex).Cells("Priorität").Value
                     Action(False)
                 End If
             End With
@@ -235,6 +235,7 @@ Public Class frmKonfHersteller
                 .Columns(0).Width = 140
             End With
         Catch ex As Exception
+            GetFehlermeldung(m_strModulName, ex.ToString)
         End Try
     End Sub
 
