@@ -61,7 +61,19 @@ Public Class frmKundenStamm
     Private Function FilterWert(ByVal strWert As String) As String
         ' A single quote would end the string literal in the filter expression, so it is doubled;
         ' O'Neil becomes 'O''Neil%'.
-        Return strWert.Replace("'", "''")
+        ' Wildcard and bracket characters are enclosed in brackets so they match literally.
+        Dim sb As New System.Text.StringBuilder()
+        For Each c As Char In strWert
+            Select Case c
+                Case "*"c, "%"c, "["c, "]"c
+                    sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
     End Function
 
     ''' <summary>
