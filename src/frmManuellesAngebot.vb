@@ -74,8 +74,9 @@ Public Class frmManuellesAngebot
     Dim m_dvFindeReifenDatensatzAusKomplex As New DataView
     Dim m_dvFindeReifenDatensatzAusGanzjahr As New DataView
     ''' <summary>
-    ''' Tyre list rows behind offers 1 to 3. They keep their values between calls, so
-    ''' GetUpdateAngebote and the XML writer read whatever row was assigned last.
+    ''' Tyre list rows behind offers 1 to 3. Offer 3 is cleared at the start of each save search;
+    ''' otherwise they keep their values between calls, so GetUpdateAngebote and the XML writer
+    ''' read whatever row was assigned last.
     ''' </summary>
     Dim m_drAngebot1 As DataRow, m_drAngebot2 As DataRow, m_drAngebot3 As DataRow
     ''' <summary>
@@ -503,8 +504,8 @@ Public Class frmManuellesAngebot
     End Sub
     ''' <summary>
     ''' Copies the quantity into the globals and builds cls_ReifenDesKunden from the current
-    ''' selection. The plus-one count is updated only for odd quantities; for even ones it keeps its
-    ''' value, and FelderZurücksetzen is where it returns to 0. It always returns True.
+    ''' selection. The plus-one count is 1 only for an odd quantity with the option checked and 0
+    ''' otherwise. It always returns True.
     ''' </summary>
     Private Function GetKundenReifenDatenManuell() As Boolean
         g_intAnzahlReifenDesKunden = CType(cboAnzahlReifen.Text, Integer)
@@ -517,6 +518,8 @@ Public Class frmManuellesAngebot
             Else
                 g_intAnzahlReifenPlusEins = 0
             End If
+        Else
+            g_intAnzahlReifenPlusEins = 0
         End If
 
         g_intAnzahlReifenDesKunden = m_intAnzahlReifenDesKunden
@@ -748,21 +751,21 @@ Public Class frmManuellesAngebot
                 New XElement("Link2", If(g_bytAnzahlAngeboteProKunde > 1, m_drAngebot2.Item("Link"), "")),
                 New XElement("Teilenummer2", If(g_bytAnzahlAngeboteProKunde > 1, m_drAngebot2.Item("Teilenummer"), "")),
                 New XElement("Nummer3", If(g_bytAnzahlAngeboteProKunde > 2, g_intReifenID_ManuellesAngebot3.ToString, "")),
-                New XElement("Fabrikat3", If(g_bytAnzahlAngeboteProKunde > 2, m_drAngebot3.Item("Fabrikat"), "")),
-                New XElement("Profil3", If(g_bytAnzahlAngeboteProKunde > 2, m_drAngebot3.Item("Profil"), "")),
-                New XElement("Dimension3", If(g_bytAnzahlAngeboteProKunde > 2, m_drAngebot3.Item("Dimension"), "")),
-                New XElement("Einzelpreis3", If(g_bytAnzahlAngeboteProKunde > 2, Convert.ToDouble(m_drAngebot3.Item("Netto")).ToString("F2"), "")),
+                New XElement("Fabrikat3", If(g_bytAnzahlAngeboteProKunde > 2 AndAlso m_drAngebot3 IsNot Nothing, m_drAngebot3.Item("Fabrikat"), "")),
+                New XElement("Profil3", If(g_bytAnzahlAngeboteProKunde > 2 AndAlso m_drAngebot3 IsNot Nothing, m_drAngebot3.Item("Profil"), "")),
+                New XElement("Dimension3", If(g_bytAnzahlAngeboteProKunde > 2 AndAlso m_drAngebot3 IsNot Nothing, m_drAngebot3.Item("Dimension"), "")),
+                New XElement("Einzelpreis3", If(g_bytAnzahlAngeboteProKunde > 2 AndAlso m_drAngebot3 IsNot Nothing, Convert.ToDouble(m_drAngebot3.Item("Netto")).ToString("F2"), "")),
                 New XElement("Anzahl3", If(g_bytAnzahlAngeboteProKunde > 2, CStr(m_intAnzahlReifenDesKunden + g_intAnzahlReifenPlusEins).ToString(), "")),
                 New XElement("Gesamt3", If(g_bytAnzahlAngeboteProKunde > 2, m_dblGesamtPreisA3.ToString("F2"), "")),
                 New XElement("Montage3", If(g_bytAnzahlAngeboteProKunde > 2, m_dblMontagekostenA2.ToString("F2"), "")),
                 New XElement("Summe3", If(g_bytAnzahlAngeboteProKunde > 2, m_dblSummeA3.ToString("F2"), "")),
                 New XElement("MwSt3", If(g_bytAnzahlAngeboteProKunde > 2, m_dblMwStA3.ToString("F2"), "")),
                 New XElement("Endbetrag3", If(g_bytAnzahlAngeboteProKunde > 2, m_dblEndbetragA3.ToString("F2"), "")),
-                New XElement("Seal3", If(g_bytAnzahlAngeboteProKunde > 2, m_drAngebot3.Item("Seal"), "")),
-                New XElement("ServOff3", If(g_bytAnzahlAngeboteProKunde > 2, m_drAngebot3.Item("ServOff"), "")),
-                New XElement("Quelle3", If(g_bytAnzahlAngeboteProKunde > 2, m_drAngebot3.Item("Quelle"), "")),
-                New XElement("Link3", If(g_bytAnzahlAngeboteProKunde > 2, m_drAngebot3.Item("Link"), "")),
-                New XElement("Teilenummer3", If(g_bytAnzahlAngeboteProKunde > 2, m_drAngebot3.Item("Teilenummer"), ""))
+                New XElement("Seal3", If(g_bytAnzahlAngeboteProKunde > 2 AndAlso m_drAngebot3 IsNot Nothing, m_drAngebot3.Item("Seal"), "")),
+                New XElement("ServOff3", If(g_bytAnzahlAngeboteProKunde > 2 AndAlso m_drAngebot3 IsNot Nothing, m_drAngebot3.Item("ServOff"), "")),
+                New XElement("Quelle3", If(g_bytAnzahlAngeboteProKunde > 2 AndAlso m_drAngebot3 IsNot Nothing, m_drAngebot3.Item("Quelle"), "")),
+                New XElement("Link3", If(g_bytAnzahlAngeboteProKunde > 2 AndAlso m_drAngebot3 IsNot Nothing, m_drAngebot3.Item("Link"), "")),
+                New XElement("Teilenummer3", If(g_bytAnzahlAngeboteProKunde > 2 AndAlso m_drAngebot3 IsNot Nothing, m_drAngebot3.Item("Teilenummer"), ""))
             )
             ' The record carries Datensatz, Ersteller (the Windows user), Vom, Angebote and Key as
             ' attributes, then the customer data and one block per offer. Blocks 2 and 3 hold
@@ -819,7 +822,7 @@ Public Class frmManuellesAngebot
                 UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, Angebot(i) & "1", m_drAngebot1.Item(AngebotDB(i)).ToString, m_bolXmlKundenDatenAnpassen)
             Next
 
-            UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Nummer1", g_arrReifenIDSaison(0).ToString, m_bolXmlKundenDatenAnpassen)
+            UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Nummer1", m_drAngebot1.Item("ID").ToString, m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Anzahl1", cboAnzahlReifen.Text, m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Gesamt1", m_dblGesamtPreisA1.ToString("F2"), m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Montage1", m_dblMontagekostenA1.ToString("F2"), m_bolXmlKundenDatenAnpassen)
@@ -829,12 +832,12 @@ Public Class frmManuellesAngebot
 
         End If
 
-        If m_drAngebot2.Item("Netto").ToString <> "" Then 'falls ein ReifenAngebot vorliegt:
+        If m_drAngebot2 IsNot Nothing AndAlso m_drAngebot2.Item("Netto").ToString <> "" Then 'falls ein ReifenAngebot vorliegt:
             For i = 0 To Angebot.GetLength(0) - 1
                 UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, Angebot(i) & "2", m_drAngebot2.Item(AngebotDB(i)).ToString, m_bolXmlKundenDatenAnpassen)
             Next
 
-            UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Nummer2", g_arrReifenIDSaison(1).ToString, m_bolXmlKundenDatenAnpassen)
+            UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Nummer2", m_drAngebot2.Item("ID").ToString, m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Anzahl2", CStr(m_intAnzahlReifenDesKunden + g_intAnzahlReifenPlusEins).ToString, m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Gesamt2", m_dblGesamtPreisA2.ToString("F2"), m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Montage2", m_dblMontagekostenA2.ToString("F2"), m_bolXmlKundenDatenAnpassen)
@@ -843,12 +846,12 @@ Public Class frmManuellesAngebot
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Endbetrag2", m_dblEndbetragA2.ToString("F2"), m_bolXmlKundenDatenAnpassen)
         End If
 
-        If m_drAngebot3.Item("Netto").ToString <> "" Then 'falls ein ReifenAngebot vorliegt:
+        If m_drAngebot3 IsNot Nothing AndAlso m_drAngebot3.Item("Netto").ToString <> "" Then 'falls ein ReifenAngebot vorliegt:
             For i = 0 To Angebot.GetLength(0) - 1
                 UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, Angebot(i) & "3", m_drAngebot3.Item(AngebotDB(i)).ToString, m_bolXmlKundenDatenAnpassen)
             Next
 
-            UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Nummer3", g_arrReifenIDSaison(2).ToString, m_bolXmlKundenDatenAnpassen)
+            UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Nummer3", m_drAngebot3.Item("ID").ToString, m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Anzahl3", CStr(m_intAnzahlReifenDesKunden + g_intAnzahlReifenPlusEins).ToString, m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Gesamt3", m_dblGesamtPreisA3.ToString("F2"), m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Montage3", m_dblMontagekostenA2.ToString("F2"), m_bolXmlKundenDatenAnpassen)
@@ -922,6 +925,7 @@ Public Class frmManuellesAngebot
     ''' </summary>
     Private Function GetManuelleAngeboteFürSaison() As Boolean
         Dim bolDoppelteAngebote As Boolean = False
+        m_drAngebot3 = Nothing
 
         With m_dvFindeReifenDatensatzAusKomplex
             .Table = g_dsReifenListe_Saison.Tables(0)
@@ -958,6 +962,7 @@ Public Class frmManuellesAngebot
     ''' </summary>
     Private Function GetManuelleAngeboteFürGanzjahr() As Boolean
         Dim bolDoppelteAngebote As Boolean = False
+        m_drAngebot3 = Nothing
 
         With m_dvFindeReifenDatensatzAusGanzjahr
             .Table = g_dsReifenListe_Ganzjahr.Tables(0)

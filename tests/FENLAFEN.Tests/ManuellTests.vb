@@ -110,18 +110,21 @@ Public Class ManuellTests
         Programm.GelieferteDaten()
         Programm.MangelListe({"Einzig", "AB-E 1", "Continental", "TS 850", "205/55R16 91H", "Nein", "4"})
         Dim hauptfenster = Programm.Hauptfenster(bolGelieferteDaten:=False)
-        For Each bolPlusEins In {True, False}
+        ' AB-DR 2: 3 with the extra tyre, then changed to 4
+        For Each strKennzeichen In {"AB-DR 2", "AB-DR 3", "AB-DR 4"}
+            Dim bolPlusEins As Boolean = strKennzeichen <> "AB-DR 4"
             Dim form = ManuellesAngebot(hauptfenster, "3", bolPlusEins)
+            If strKennzeichen = "AB-DR 2" Then Oberflaeche.Ausführen(Sub() form.cboAnzahlReifen.SelectedItem = "4")
             Dim strVorschau As String = File.ReadAllText(Programm.Datei("Angebote\Angebotsvorschau.html"))
             Oberflaeche.Ausführen(Sub()
-                                      form.txtKennzeichen.Text = If(bolPlusEins, "AB-DR 3", "AB-DR 4")
+                                      form.txtKennzeichen.Text = strKennzeichen
                                       Oberflaeche.Klicken(form.cmdAngebotAnzeigen)
                                   End Sub)
             Dim angebot = Manuelle().Last()
             For Each strFeld In {"Endbetrag1", "Endbetrag2", "Endbetrag3"}
                 Assert.Contains("<b>" & CDbl(angebot.Element(strFeld).Value).ToString("N2") & "</b>", strVorschau)
             Next
-            Assert.Equal(If(bolPlusEins, "3|4|4", "3|3|3"), Felder(angebot, "Anzahl1", "Anzahl2", "Anzahl3"))
+            Assert.Equal(If(strKennzeichen = "AB-DR 2", "4|4|4", If(bolPlusEins, "3|4|4", "3|3|3")), Felder(angebot, "Anzahl1", "Anzahl2", "Anzahl3"))
         Next
         ' frmMain lists the second manual offer although the defect list has one customer only
         Dim strKunde As String = Nothing
