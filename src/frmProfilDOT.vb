@@ -24,9 +24,9 @@ Public Class frmProfilDOT
     Private Sub LadeCbo()
 
         Dim strArrReifenalter() As String = {"6", "7", "8"}
-        ' These values are written with a decimal comma. Double.TryParse reads them with the
-        ' current culture, so their numeric value depends on that culture's decimal separator.
-        Dim StrArrProfilTiefe() As String = {"3,0", "3,5", "4,0", "4,5", "5,0", "5,5", "6,0"}
+        ' These values are formatted with the current culture, so Double.TryParse reads them back
+        ' with the same decimal separator.
+        Dim StrArrProfilTiefe() As String = Array.ConvertAll(Of Double, String)(New Double() {3.0, 3.5, 4.0, 4.5, 5.0, 5.5, 6.0}, Function(d) d.ToString("0.0"))
 
         With cboReifenalter
             .Items.AddRange(strArrReifenalter)
