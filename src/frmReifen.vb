@@ -52,9 +52,17 @@ Public Class frmReifen
         Dim r As Integer
         ' DataView.Find returns -1 when no row has that key; Rows(-1) then throws inside the Try
         ' and only a console message results.
-        r = g_dvFindeReifenDatensatzAus_Saison.Find(g_intIdReifenListe)
+        If optSaison.Checked = True Then
+            r = g_dvFindeReifenDatensatzAus_Saison.Find(g_intIdReifenListe)
+        Else
+            r = g_dvFindeReifenDatensatzAus_Ganzjahr.Find(g_intIdReifenListe)
+        End If
         Try
-            row = g_dsReifenListe_Saison.Tables(0).Rows(r)
+            If optSaison.Checked = True Then
+                row = g_dsReifenListe_Saison.Tables(0).Rows(r)
+            Else
+                row = g_dsReifenListe_Ganzjahr.Tables(0).Rows(r)
+            End If
             Dim strLink As String = row("Link").ToString
             Process.Start(strLink)
         Catch ex As Exception
