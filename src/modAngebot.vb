@@ -157,8 +157,8 @@ Module modAngebot
                     Dim dr As DataRow = drv.Row
                     Dim strprofilListe As String = LCase(Regex.Replace(dr.Item(2).ToString, m_strAlleSonderUndLeerzeichen, ""))
                     'Es wird geprüft ob der Profil Name des Kundenreifens von einem im Katalog stehenden Profil Namens im Katalog Eintrag enthalten ist sowie umgekehrt
-                    If Regex.IsMatch(strProfilKundenReifen, strprofilListe, RegexOptions.IgnoreCase) Or _
-                        Regex.IsMatch(strprofilListe, strProfilKundenReifen, RegexOptions.IgnoreCase) Then
+                    If (strprofilListe <> "" AndAlso strProfilKundenReifen.Contains(strprofilListe)) Or _
+                        (strProfilKundenReifen <> "" AndAlso strprofilListe.Contains(strProfilKundenReifen)) Then
                         intReifenID = Convert.ToInt32(dr.Item(0).ToString)
                         If intReifenID > 0 Then
                             m_strAngeboteneFabrikateAusReifenListe += LCase(Replace(dr.Item(1).ToString, " ", ""))
@@ -197,7 +197,7 @@ Module modAngebot
                         intReifenID = Convert.ToInt32(dr.Item(0).ToString)
                     End If
                     If intReifenID = 0 Then
-                        If Regex.IsMatch(strProfilKundenReifen, strProfilDerListe, RegexOptions.IgnoreCase) Or Regex.IsMatch(strProfilDerListe, strProfilKundenReifen, RegexOptions.IgnoreCase) Then
+                        If (strProfilDerListe <> "" AndAlso strProfilKundenReifen.Contains(strProfilDerListe)) Or (strProfilKundenReifen <> "" AndAlso strProfilDerListe.Contains(strProfilKundenReifen)) Then
                             intReifenID = Convert.ToInt32(dr.Item(0).ToString)
                         End If
                     End If
@@ -208,6 +208,7 @@ Module modAngebot
                     'Anzahl Reifen des Kunden muss erhöht werden 
                     g_bolAnzahlReifenDesKundenPlusEins = True
                     intReifenID = SetAngebot1(dv, True, bolGanzjahr)
+                    Return intReifenID
                 End If
             Next
             'wenn oben kein Angebot gefunden wurde, muss die Anzahl der Reifen des Kunden erhöht werden
@@ -601,10 +602,12 @@ Module modAngebot
         If g_bolBevorratungBevorzugt Then
             intA_Angebot_1 = SetAngebot1(g_dvErgebnisAusFilterFavoritenAus_Saison, False, False)
 
-            m_drAngebot = g_dsReifenListe_Saison.Tables(0).Rows(m_dvFindeDatensatz.Find(intA_Angebot_1))
+            If intA_Angebot_1 > 0 Then
+                m_drAngebot = g_dsReifenListe_Saison.Tables(0).Rows(m_dvFindeDatensatz.Find(intA_Angebot_1))
 
-            If m_drAngebot.Item("ServOff").ToString = "Bevor." Then
-                bolServOff = True
+                If m_drAngebot.Item("ServOff").ToString = "Bevor." Then
+                    bolServOff = True
+                End If
             End If
         Else
             intA_Angebot_1 = SetAngebot1(m_dvErgebnisReifenSuche_Saison, True, False)
@@ -678,7 +681,7 @@ Module modAngebot
 
 
                     If g_dvAlleReifenDerSaison.Count > 1 Then
-                        Dim tupItem As (Integer, String) = SetGünstigesReifenAngebot(g_dvAlleReifenDerSaison, intA_Angebot_1, m_drAngebot.Item("Link").ToString, 2)
+                        Dim tupItem As (Integer, String) = SetGünstigesReifenAngebot(g_dvAlleReifenDerSaison, intA_Angebot_2, m_drAngebot.Item("Link").ToString, 2)
 
 
                         intA_Angebot_2 = tupItem.Item1
