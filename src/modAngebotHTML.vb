@@ -233,9 +233,9 @@ Module modAngebotHTML
         ' non-numeric entry throws.
         Dim lngZaehler As Integer = 33
 
-        ' When config 27, the list of right-hand header images, is empty, only the logo from
-        ' config 25 is shown, in one flex item.
-        If ArrFelderKonfigToolNutzer(27, 1) = "" Then
+        ' When config 27, the list of right-hand header images, is empty and config 25 is set,
+        ' only the logo from config 25 is shown, in one flex item.
+        If ArrFelderKonfigToolNutzer(27, 1) = "" And ArrFelderKonfigToolNutzer(25, 1) <> "" Then
             strHTML = strHTML & "<section class=""flex-item-kopf"">" & vbNewLine
             strHTML = strHTML & "<img height=" & (ArrFelderKonfigToolNutzer(26, 1) + lngZaehler).ToString & " src=""" & ArrFelderKonfigToolNutzer(25, 1) & """/>" & vbNewLine
             strHTML = strHTML & "</section>" & vbNewLine
@@ -588,9 +588,8 @@ Module modAngebotHTML
         strNewHTML_Kopf = strNewHTML_Kopf & "           <td>" & GetAbsender() & "</td>" & vbNewLine
         strNewHTML_Kopf = strNewHTML_Kopf & "           <td></td>" & vbNewLine
         ' The date is a two-digit day, the full month name and a four-digit year, e.g. day 5 gives
-        ' '05. '. The month name comes from the current thread culture, because no culture is
-        ' passed.
-        strNewHTML_Kopf = strNewHTML_Kopf & "           <td align=right> " & UmlauteSuchenUndErsetzen(DateTime.Now.ToString("dd") & ". " & DateTime.Now.ToString("MMMM") & " " & DateTime.Now.ToString("yyyy")) & "</td>" & vbNewLine
+        ' '05. '. The month name comes from the German culture held in kultur.
+        strNewHTML_Kopf = strNewHTML_Kopf & "           <td align=right> " & UmlauteSuchenUndErsetzen(DateTime.Now.ToString("dd") & ". " & DateTime.Now.ToString("MMMM", kultur) & " " & DateTime.Now.ToString("yyyy")) & "</td>" & vbNewLine
         strNewHTML_Kopf = strNewHTML_Kopf & "           <td></td>" & vbNewLine
         strNewHTML_Kopf = strNewHTML_Kopf & "       </tr>" & vbNewLine
         strNewHTML_Kopf = strNewHTML_Kopf & "       <tr>" & vbNewLine
@@ -706,7 +705,7 @@ Module modAngebotHTML
         ' mail link built the same way as in GetKopfHTML_Drucken.
         strNewHTML_Kopf = strNewHTML_Kopf & "<section class=""flex-item-adresse adresse-extras item-rechts"">" & vbNewLine
         strNewHTML_Kopf = strNewHTML_Kopf & "<p>" & vbNewLine
-        strNewHTML_Kopf = strNewHTML_Kopf & "<br>" & UmlauteSuchenUndErsetzen(DateTime.Now.ToString("dd") & ". " & DateTime.Now.ToString("MMMM") & " " & DateTime.Now.ToString("yyyy")) & "<br>" & vbNewLine
+        strNewHTML_Kopf = strNewHTML_Kopf & "<br>" & UmlauteSuchenUndErsetzen(DateTime.Now.ToString("dd") & ". " & DateTime.Now.ToString("MMMM", kultur) & " " & DateTime.Now.ToString("yyyy")) & "<br>" & vbNewLine
         strNewHTML_Kopf = strNewHTML_Kopf & "<br>"
         strNewHTML_Kopf = strNewHTML_Kopf & UmlauteSuchenUndErsetzen(ArrFelderKonfigToolNutzer(8, 1)) & "<br>"
         strNewHTML_Kopf = strNewHTML_Kopf & UmlauteSuchenUndErsetzen(ArrFelderKonfigToolNutzer(9, 1)) & "<br>"
@@ -956,9 +955,9 @@ Module modAngebotHTML
         ' No extra height here, so the logo uses config 26 as given.
         Dim lngZaehler As Integer = 0
 
-        ' Header choice as on the screen page: only the logo when config 27 is empty, otherwise a
-        ' table with the logo on the left and the config 27 images on the right.
-        If ArrFelderKonfigToolNutzer(27, 1) = "" Then
+        ' Header choice as on the screen page: only the logo when config 27 is empty and config 25
+        ' is set, otherwise a table with the logo on the left and the config 27 images on the right.
+        If ArrFelderKonfigToolNutzer(27, 1) = "" And ArrFelderKonfigToolNutzer(25, 1) <> "" Then
             strHTML = strHTML & "<img height=" & (ArrFelderKonfigToolNutzer(26, 1) + lngZaehler).ToString & " src=""" & ArrFelderKonfigToolNutzer(25, 1) & """/>" & vbNewLine
         Else
             If ArrFelderKonfigToolNutzer(25, 1) = "" And ArrFelderKonfigToolNutzer(27, 1) = "" Then
