@@ -698,9 +698,9 @@ Module modAngebotsVorschauHTML
         strText = strText & "       <tr>" & vbCrLf
         strText = strText & "           <td>Profil</td>" & vbCrLf
         strText = strText & "           <td>" & UmlauteSuchenUndErsetzen(m_drKundenReifen("Reifenmodell")) & "</td>" & vbCrLf
-        strText = strText & "           <td>" & UmlauteSuchenUndErsetzen(m_drKundenReifen("Profil1")) & "<br>" & vbCrLf
-        If g_bytAnzahlAngeboteProKunde > 1 Then strText = strText & "           <td>" & UmlauteSuchenUndErsetzen(m_drKundenReifen("Profil2")) & vbCrLf
-        If g_bytAnzahlAngeboteProKunde > 2 Then strText = strText & "           <td>" & UmlauteSuchenUndErsetzen(m_drKundenReifen("Profil3")) & "<br>" & vbCrLf
+        strText = strText & "           <td>" & UmlauteSuchenUndErsetzen(m_drKundenReifen("Profil1")) & "</td>" & vbCrLf
+        If g_bytAnzahlAngeboteProKunde > 1 Then strText = strText & "           <td>" & UmlauteSuchenUndErsetzen(m_drKundenReifen("Profil2")) & "</td>" & vbCrLf
+        If g_bytAnzahlAngeboteProKunde > 2 Then strText = strText & "           <td>" & UmlauteSuchenUndErsetzen(m_drKundenReifen("Profil3")) & "</td>" & vbCrLf
         strText = strText & "       </tr>" & vbCrLf
 
         strText = strText & "       <tr>" & vbCrLf
