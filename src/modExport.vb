@@ -12,7 +12,7 @@ Module modExport
 		' Each row of this table is one customer, and the offer columns for that customer are
 		' written back into the same row.
 		Dim dtKunden As DataTable = g_dsAngeboteKundenReifenFürSaison.Tables(0)
-		frmMain.pbToolStrip.Maximum = dtKunden.Rows.Count - 1
+		frmMain.pbToolStrip.Maximum = Math.Max(0, dtKunden.Rows.Count - 1)
 
 		' The loop index is a row position, and the called methods use it both as the row to read
 		' and as the customer part of the offer number.
@@ -51,12 +51,12 @@ Module modExport
 		Dim intAngebotsNummer As Integer = 1
 
 		Dim dtKunden As DataTable = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0)
-		frmMain.pbToolStrip.Maximum = dtKunden.Rows.Count - 1
+		frmMain.pbToolStrip.Maximum = Math.Max(0, dtKunden.Rows.Count - 1)
 
 		For intKunde As Integer = 0 To dtKunden.Rows.Count - 1
 
-			' GetKundenReifenFürGanzjahr has no Try around most of its reads, so a bad customer
-			' row can raise an exception here and end the whole loop.
+			' GetKundenReifenFürGanzjahr returns False for a customer row whose values cannot be
+			' read, so that customer is skipped.
 			If GetKundenReifenFürGanzjahr(intKunde) Then
 				If g_arrReifenIDGanzjahr(0) > 0 Then
 					For Each intReifenID As Integer In g_arrReifenIDGanzjahr
@@ -361,22 +361,26 @@ Module modExport
 		Dim intAnzahlReifenProKunde As Integer
 
 		Try
-			' Only this first read is guarded; a missing size returns False.
+			' This first read is guarded on its own; a missing size returns False.
 			g_strReifengröße_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("Größe")
 		Catch ex As Exception
 			Return False
 		End Try
 
 
-		' These reads have no Try, so a bad value throws to the caller instead of returning False.
-		strMarke_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("Marke")
-		strModell_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("Reifenmodell")
-		strReifengröße_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("Größe")
-		intKMH_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("kmh")
-		intLdWert_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("LdWert")
-		strRF_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("RF")
-		intAnzahlReifenProKunde = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("Stück")
-		strSealReifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("Seal")
+		' A bad value in these reads returns False, so the caller skips this customer.
+		Try
+			strMarke_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("Marke")
+			strModell_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("Reifenmodell")
+			strReifengröße_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("Größe")
+			intKMH_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("kmh")
+			intLdWert_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("LdWert")
+			strRF_Kundenreifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("RF")
+			intAnzahlReifenProKunde = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("Stück")
+			strSealReifen = g_dsAngeboteKundenReifenFürGanzjahr.Tables(0).Rows(intKunden_ID).Item("Seal")
+		Catch ex As Exception
+			Return False
+		End Try
 
 
 		cls_ReifenDesKunden = New clsReifen(strMarke_Kundenreifen, strModell_Kundenreifen, strReifengröße_Kundenreifen, intKMH_Kundenreifen, intLdWert_Kundenreifen, strRF_Kundenreifen, strSealReifen, intAnzahlReifenProKunde)
