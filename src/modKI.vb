@@ -51,6 +51,9 @@ Module modKI
                     Result = 99
                 End If
             End If
+            If Result = 100 And Not String.Equals(String1, String2) Then
+                Result = 99
+            End If
         Catch ex As Exception
 
         End Try
