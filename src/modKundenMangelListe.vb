@@ -50,13 +50,13 @@ Module modKundenMangelListe
                 drNeueKundeReifen("Reifenmodell") = .Rows(intZeile)("Reifenmodell")
 
                 ' Every "ZR" becomes "R", so "225/45ZR17" is shown as "225/45R17". A DBNull
-                ' dimension cannot be converted to text for Replace and throws.
-                drNeueKundeReifen("Dimension") = Replace(.Rows(intZeile)("Dimension"), "ZR", "R")
+                ' dimension is shown empty.
+                drNeueKundeReifen("Dimension") = Replace(.Rows(intZeile)("Dimension").ToString, "ZR", "R")
 
 
-                ' Only the exact text "Ja" counts here; any other value, including "Seal", becomes
-                ' "Nein". The mailing tables also accept "Seal". CStr throws on a DBNull value.
-                If CStr(.Rows(intZeile)("Seal")) = "Ja" Then
+                ' "Ja" and "Seal" count as sealed, as in the mailing tables; any other value,
+                ' including an empty cell, becomes "Nein".
+                If .Rows(intZeile)("Seal").ToString = "Ja" Or .Rows(intZeile)("Seal").ToString = "Seal" Then
                     drNeueKundeReifen("Seal") = "Ja"
                 Else
                     drNeueKundeReifen("Seal") = "Nein"
@@ -190,7 +190,7 @@ Module modKundenMangelListe
 
                 ' The stored Dimension keeps its spaces; only the working copy below is stripped
                 ' of them.
-                drNeueKundeAngebotOffen("Dimension") = Replace(.Rows(intZeile)("Dimension"), "ZR", "R")
+                drNeueKundeAngebotOffen("Dimension") = Replace(.Rows(intZeile)("Dimension").ToString, "ZR", "R")
                 drNeueKundeAngebotOffen("Stück") = .Rows(intZeile)("Stück")
                 ' Here "Seal" also maps to "Ja". Or evaluates both CStr calls, and either throws
                 ' on DBNull.
@@ -229,7 +229,7 @@ Module modKundenMangelListe
 
 
                 ' Ab hier wird Dimensonsspaten auseinander genommen
-                strStücklistungSpaceEntfernen = Replace(.Rows(intZeile)("Dimension"), "ZR", "R")
+                strStücklistungSpaceEntfernen = Replace(.Rows(intZeile)("Dimension").ToString, "ZR", "R")
                 ' Parsing works on a copy with "ZR" turned into "R" and then all spaces removed,
                 ' so "225/45 ZR17 94Y" becomes "225/45R1794Y".
                 strStücklistungSpaceEntfernen = Replace(strStücklistungSpaceEntfernen, " ", "")               ' Entfernt ein eventuelles Leerzeichen in z.B.: "225/45 R17"
@@ -252,8 +252,8 @@ Module modKundenMangelListe
                     If CountCharacter(strStücklistungSpaceEntfernen, "/"c) = 1 Then                  ' "XXX/XXXRXX" ist in der Größe nur 1x "/" vorhanden und muß geprüft werden
 
                         ' Whatever GetSpezi_DimensKategorie returns becomes the RF code.
-                        ' "WasAnderes" selects the trimming step below, and because it stays in
-                        ' strRunFlat, it is also what the RF column receives.
+                        ' "WasAnderes" selects the trimming step below; it stays in strRunFlat,
+                        ' but the RF column receives "" for it.
                         strRunFlat = GetSpezi_DimensKategorie(strStücklistungSpaceEntfernen) ' Wenn "XXX/XXXRXX" Endung mit "WasAnderes" identifiziert wurde = "WasAnderes" sonst = die gefundene "Spedi"- Dimensionsänderung. 
 
                         '##############################################################################################################################
@@ -286,9 +286,9 @@ Module modKundenMangelListe
                         End If
                     End If
                 End If
-                ' RF ends up as "", "C", "WasAnderes" or whatever other code
-                ' GetSpezi_DimensKategorie returned.
-                drNeueKundeAngebotOffen("RF") = strRunFlat
+                ' RF ends up as "", "C" or whatever other code
+                ' GetSpezi_DimensKategorie returned; "WasAnderes" is stored as "".
+                drNeueKundeAngebotOffen("RF") = If(strRunFlat = "WasAnderes", "", strRunFlat)
                 If strRunFlat <> "" Then
                     ' Replace removes every occurrence of the code, not just a trailing one. With
                     ' "C", any other "C" in the string goes too; with "WasAnderes", the string is
@@ -468,7 +468,7 @@ Module modKundenMangelListe
                 End If
                 drNeueKundeAngebotOffen("Reifenmodell") = strReifenModelText
 
-                drNeueKundeAngebotOffen("Dimension") = Replace(.Rows(intZeile)("Dimension"), "ZR", "R")
+                drNeueKundeAngebotOffen("Dimension") = Replace(.Rows(intZeile)("Dimension").ToString, "ZR", "R")
                 drNeueKundeAngebotOffen("Stück") = .Rows(intZeile)("Stück")
                 ' As in the year-round table, both "Ja" and "Seal" count as sealed.
                 If CStr(.Rows(intZeile)("Seal")) = "Ja" Or CStr(.Rows(intZeile)("Seal")) = "Seal" Then
@@ -503,7 +503,7 @@ Module modKundenMangelListe
 
 
                 ' Ab hier wird Dimensonsspaten auseinander genommen
-                strStücklistungSpaceEntfernen = Replace(.Rows(intZeile)("Dimension"), "ZR", "R")
+                strStücklistungSpaceEntfernen = Replace(.Rows(intZeile)("Dimension").ToString, "ZR", "R")
                 strStücklistungSpaceEntfernen = Replace(strStücklistungSpaceEntfernen, " ", "")               ' Entfernt ein eventuelles Leerzeichen in z.B.: "225/45 R17"
                 If strStücklistungSpaceEntfernen = "" Then
                     Dim strText As String = "Bitte die Dimension des Kunden-Reifen in Zeile ''" & intZeile + 1 & "'' (Kennzeichen: " & CStr(.Rows(intZeile)("Kennzeichen")) & ") prüfen!"
@@ -546,7 +546,7 @@ Module modKundenMangelListe
                         End If
                     End If
                 End If
-                drNeueKundeAngebotOffen("RF") = strRunFlat
+                drNeueKundeAngebotOffen("RF") = If(strRunFlat = "WasAnderes", "", strRunFlat)
                 If strRunFlat <> "" Then
                     ' Removes every occurrence of the RF code, so a "C" elsewhere in the dimension
                     ' disappears too before the split.
