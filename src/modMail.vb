@@ -97,7 +97,7 @@ Module modMail
         strHTML += "<!DOCTYPE html PUBLIC "" "">"
         strHTML += "<html>"
         strHTML += "<head>"
-        strHTML += "<meta charset=''utf-8''>"
+        strHTML += "<meta charset=""utf-8"">"
         strHTML += "<title>Reifen-Angebot</title>"
         strHTML += "</head>"
         strHTML += "<body>"
