@@ -32,7 +32,7 @@ Module modPDF
             ' PDF-Datei speichern
             pdfDocument.Save(pdfOutputPath)
         Catch ex As Exception
-            Stop
+            Console.WriteLine("Fehler bei der PDF-Erstellung: " & ex.Message)
         End Try
 
     End Sub
@@ -89,7 +89,7 @@ Module modPDF
             Dim pdfDocument As PdfDocument = PdfGenerator.GeneratePdf(htmlContent, PageSize.A4, 20)
 
             ' Save the PDF to a file
-            Dim forpdfPath As String = Path.Combine(strDateipfad.Replace(".html", ".pdf"))
+            Dim forpdfPath As String = Path.ChangeExtension(strDateipfad, ".pdf")
             pdfDocument.Save(forpdfPath)
 
             ' Close the PDF document
@@ -135,8 +135,12 @@ Module modPDF
             Return input
         End If
 
-        ' Finde den letzten Schrägstrich im String
-        Dim endIndex As Integer = input.LastIndexOf("/")
+        ' Finde das Ende der URL (schließende Anführungszeichen)
+        Dim urlEndIndex As Integer = input.IndexOf("''", startIndex + " src=''".Length)
+        Dim searchEnd As Integer = If(urlEndIndex = -1, input.Length - 1, urlEndIndex)
+
+        ' Finde den letzten Schrägstrich innerhalb der URL
+        Dim endIndex As Integer = input.LastIndexOf("/", searchEnd)
 
         ' Validierung: Wenn kein Schrägstrich nach dem Start gefunden wird, gib den Originalstring zurück
         If endIndex <= startIndex Then
