@@ -226,6 +226,9 @@ Module modRohdatenMangelListeAusCross_Selektion_2
         'Profil- oder DOT-Informationen)
 
         'Datatable Jüngstes Profil inklusive Key-Spalte bestückn. Key-Spalte ist die Verbindung zum Datatable Selektion und Mängel
+        m_dtJüngstesProfil = New DataTable("Profil")
+        m_dtMängel = New DataTable("Mängel")
+        m_dtAdresse = New DataTable("Adressen")
         SetKeyDimensionUndLagerortNachJüngsterDOT()
 
         'Löschen der Zeilen welche nicht in die Mängelliste müssen
