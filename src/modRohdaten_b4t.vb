@@ -532,10 +532,13 @@ Module modRohdaten_b4t
                 End Using
             Catch ex As Exception
                 ' Fehlerbehandlung, falls eine Datei nicht gelesen werden kann
+                MessageBox.Show("Die Datei ''" & Path.GetFileName(_file) & "'' konnte nicht gelesen werden:" & Environment.NewLine & ex.Message,
+                                "Datei nicht lesbar",
+                                MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
         Next
 
-        ' Files that threw while being opened or read were passed over by the empty Catch. They do
+        ' Files that threw while being opened or read were reported by the Catch and skipped. They do
         ' not add to the count.
         Return anzahl
 
