@@ -130,7 +130,7 @@ Module modShare
         ElseIf (Regex.IsMatch(strDimension, "^\d{3}/\d{2}R\d{2}\s\d{2,3}[A-Z]\sXL/C\s", RegexOptions.IgnoreCase Or RegexOptions.Singleline)) Then
             GetSpezi_DimensKategorie = "XL/C"
         ElseIf (Regex.IsMatch(strDimension, "^\d{3}/\d{2}R\d{2}\s\d{2,3}[A-Z]\sXL/HL\s", RegexOptions.IgnoreCase Or RegexOptions.Singleline)) Then
-            GetSpezi_DimensKategorie = " XL/HL"
+            GetSpezi_DimensKategorie = "XL/HL"
         ElseIf (Regex.IsMatch(strDimension, "^\d{3}/\d{2}R\d{2}\s\d{2,3}[A-Z]\sXL/LT\s", RegexOptions.IgnoreCase Or RegexOptions.Singleline)) Then
             GetSpezi_DimensKategorie = "XL/LT"
         Else
@@ -237,12 +237,12 @@ Module modShare
             Dim str_GetSpeedIndex As String = strSpeedIndex
             ' Combined markings are reduced to one letter first, because the single-letter steps
             ' below would otherwise turn the R and the slash into extra digits.
-            str_GetSpeedIndex = Replace(str_GetSpeedIndex, "W/VR", "Y")
+            str_GetSpeedIndex = Replace(str_GetSpeedIndex, "W/VR", "W")
             str_GetSpeedIndex = Replace(str_GetSpeedIndex, "Y/VR", "Y")
             str_GetSpeedIndex = Replace(str_GetSpeedIndex, "W/ZR", "W")
             str_GetSpeedIndex = Replace(str_GetSpeedIndex, "Y/ZR", "Y")
-            str_GetSpeedIndex = Replace(str_GetSpeedIndex, "(Y", "Y")
             str_GetSpeedIndex = Replace(str_GetSpeedIndex, "(Y)", "Y")
+            str_GetSpeedIndex = Replace(str_GetSpeedIndex, "(Y", "Y")
 
             ' The A codes are rewritten before the single letters, because no rule maps a lone "A"
             ' and the digit after it becomes part of the number.
@@ -304,7 +304,7 @@ Module modShare
 
         ' And binds tighter than Or, so a minus sign passes only when negativeZahl is True. Digits
         ' and the comma always pass.
-        If (IsNumeric(TextBoxKeyPress.KeyChar) Or TextBoxKeyPress.KeyChar = "," Or TextBoxKeyPress.KeyChar = "-" And negativeZahl = True) Then
+        If (IsNumeric(TextBoxKeyPress.KeyChar) Or TextBoxKeyPress.KeyChar = ControlChars.Back Or TextBoxKeyPress.KeyChar = "," Or TextBoxKeyPress.KeyChar = "-" And negativeZahl = True) Then
             '' Auch wenn eine Negative Zahl erlaubt ist muss das '-' Zeichen an die erste Stelle, also Index=0 da ansonten doe Zahl falsch ist -422-  Es ist dann Falsch
             ErrTxtFürTextbox.SetError(TextBoxName, "")
         Else
