@@ -261,7 +261,7 @@ Module modXml
         Return strWert
     End Function
     ''' <summary>
-    ''' Performs a textual replacement rather than a DOM edit. The old text is the first Datum
+    ''' Performs a textual replacement rather than a DOM edit. The old text is the first TagName
     ''' element's value wrapped in TagName tags, and every case-insensitive regex match of that
     ''' string in the raw file is replaced by neuerWert wrapped in the same tags. Returns False only
     ''' when the file does not exist.
@@ -275,14 +275,13 @@ Module modXml
 
         If IO.File.Exists(strPfadUndDatei) Then
             ' Inhalt der Datei einlesen
-            altesDatum = GetWertAusXmlKnoten("Datum", strPfadUndDatei)
+            altesDatum = GetWertAusXmlKnoten(TagName, strPfadUndDatei)
             xmlContent = File.ReadAllText(strPfadUndDatei)
             alterWert = $"<{TagName}>{altesDatum}</{TagName}>"
             neuerWertUmhülltMitTag = $"<{TagName}>{neuerWert}</{TagName}>"
-            ' The old text is used as a regular expression pattern and the new text as a
-            ' replacement pattern, so characters with regex meaning in either value are
-            ' interpreted rather than taken literally.
-            updatedContent = Regex.Replace(xmlContent, alterWert, neuerWertUmhülltMitTag, RegexOptions.IgnoreCase)
+            ' The old text is escaped before use as a pattern and "$" is doubled in the new
+            ' text, so characters with regex meaning in either value are taken literally.
+            updatedContent = Regex.Replace(xmlContent, Regex.Escape(alterWert), neuerWertUmhülltMitTag.Replace("$", "$$"), RegexOptions.IgnoreCase)
             File.WriteAllText(strPfadUndDatei, updatedContent)
             Return True
         Else
