@@ -739,7 +739,7 @@ Public Class frmManuellesAngebot
                 New XElement("Profil2", If(g_bytAnzahlAngeboteProKunde > 1, m_drAngebot2.Item("Profil"), "")),
                 New XElement("Dimension2", If(g_bytAnzahlAngeboteProKunde > 1, m_drAngebot2.Item("Dimension"), "")),
                 New XElement("Einzelpreis2", If(g_bytAnzahlAngeboteProKunde > 1, Convert.ToDouble(m_drAngebot2.Item("Netto")).ToString("F2"), "")),
-                New XElement("Anzahl2", If(g_bytAnzahlAngeboteProKunde > 1, CStr(m_intAnzahlReifenDesKunden + g_intAnzahlReifenPlusEins).ToString(), "")),
+                New XElement("Anzahl2", If(g_bytAnzahlAngeboteProKunde > 1, (m_intAnzahlReifenDesKunden + g_intAnzahlReifenPlusEins).ToString(), "")),
                 New XElement("Gesamt2", If(g_bytAnzahlAngeboteProKunde > 1, m_dblGesamtPreisA2.ToString("F2"), "")),
                 New XElement("Montage2", If(g_bytAnzahlAngeboteProKunde > 1, m_dblMontagekostenA2.ToString("F2"), "")),
                 New XElement("Summe2", If(g_bytAnzahlAngeboteProKunde > 1, m_dblSummeA2.ToString("F2"), "")),
@@ -755,7 +755,7 @@ Public Class frmManuellesAngebot
                 New XElement("Profil3", If(g_bytAnzahlAngeboteProKunde > 2 AndAlso m_drAngebot3 IsNot Nothing, m_drAngebot3.Item("Profil"), "")),
                 New XElement("Dimension3", If(g_bytAnzahlAngeboteProKunde > 2 AndAlso m_drAngebot3 IsNot Nothing, m_drAngebot3.Item("Dimension"), "")),
                 New XElement("Einzelpreis3", If(g_bytAnzahlAngeboteProKunde > 2 AndAlso m_drAngebot3 IsNot Nothing, Convert.ToDouble(m_drAngebot3.Item("Netto")).ToString("F2"), "")),
-                New XElement("Anzahl3", If(g_bytAnzahlAngeboteProKunde > 2, CStr(m_intAnzahlReifenDesKunden + g_intAnzahlReifenPlusEins).ToString(), "")),
+                New XElement("Anzahl3", If(g_bytAnzahlAngeboteProKunde > 2, (m_intAnzahlReifenDesKunden + g_intAnzahlReifenPlusEins).ToString(), "")),
                 New XElement("Gesamt3", If(g_bytAnzahlAngeboteProKunde > 2, m_dblGesamtPreisA3.ToString("F2"), "")),
                 New XElement("Montage3", If(g_bytAnzahlAngeboteProKunde > 2, m_dblMontagekostenA2.ToString("F2"), "")),
                 New XElement("Summe3", If(g_bytAnzahlAngeboteProKunde > 2, m_dblSummeA3.ToString("F2"), "")),
@@ -838,7 +838,7 @@ Public Class frmManuellesAngebot
             Next
 
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Nummer2", m_drAngebot2.Item("ID").ToString, m_bolXmlKundenDatenAnpassen)
-            UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Anzahl2", CStr(m_intAnzahlReifenDesKunden + g_intAnzahlReifenPlusEins).ToString, m_bolXmlKundenDatenAnpassen)
+            UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Anzahl2", (m_intAnzahlReifenDesKunden + g_intAnzahlReifenPlusEins).ToString, m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Gesamt2", m_dblGesamtPreisA2.ToString("F2"), m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Montage2", m_dblMontagekostenA2.ToString("F2"), m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Summe2", m_dblSummeA2.ToString("F2"), m_bolXmlKundenDatenAnpassen)
@@ -852,7 +852,7 @@ Public Class frmManuellesAngebot
             Next
 
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Nummer3", m_drAngebot3.Item("ID").ToString, m_bolXmlKundenDatenAnpassen)
-            UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Anzahl3", CStr(m_intAnzahlReifenDesKunden + g_intAnzahlReifenPlusEins).ToString, m_bolXmlKundenDatenAnpassen)
+            UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Anzahl3", (m_intAnzahlReifenDesKunden + g_intAnzahlReifenPlusEins).ToString, m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Gesamt3", m_dblGesamtPreisA3.ToString("F2"), m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Montage3", m_dblMontagekostenA2.ToString("F2"), m_bolXmlKundenDatenAnpassen)
             UpdateKnotenNachKeyManuelleAngebote(m_strDateiPfadAngeboteManuelle, "Table1", m_strKey, "Summe3", m_dblSummeA3.ToString("F2"), m_bolXmlKundenDatenAnpassen)
