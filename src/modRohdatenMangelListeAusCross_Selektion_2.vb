@@ -594,13 +594,13 @@ Module modRohdatenMangelListeAusCross_Selektion_2
         For Each item In groupedResults
 
             'höchste Produktionswoche ermitteln
-            Dim strHighestProd As DataRow = item.OrderByDescending(Function(ramel As DataRow)
+            Dim drHighestProd As DataRow = item.OrderByDescending(Function(drZeile As DataRow)
                                                                        ' The sort value is the last two DOT digits: '2419'
                                                                        ' gives 19 and '0521' gives 21, so the '0521' row is
                                                                        ' chosen. Short or non-numeric DOT text sorts as 0,
                                                                        ' and on ties the first row in file order wins
                                                                        ' because OrderByDescending is stable.
-                                                                       Dim strDot As String = ramel("DOT").ToString().Trim()
+                                                                       Dim strDot As String = drZeile("DOT").ToString().Trim()
                                                                        Dim intWoche As Integer = 0
                                                                        If strDot.Length >= 2 Then Integer.TryParse(strDot.Substring(strDot.Length - 2), intWoche)
                                                                        Return intWoche
@@ -611,10 +611,10 @@ Module modRohdatenMangelListeAusCross_Selektion_2
             With m_dtJüngstesProfil
 
                 Dim newRow As DataRow = .NewRow()
-                newRow("Dimension") = strHighestProd("Dimension")
-                newRow("Lagerort") = strHighestProd("Lagerort")
-                newRow("Marke") = strHighestProd("Marke")
-                newRow("Reifenmodell") = strHighestProd("Reifenmodell")
+                newRow("Dimension") = drHighestProd("Dimension")
+                newRow("Lagerort") = drHighestProd("Lagerort")
+                newRow("Marke") = drHighestProd("Marke")
+                newRow("Reifenmodell") = drHighestProd("Reifenmodell")
                 .Rows.Add(newRow)
 
             End With

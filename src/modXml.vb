@@ -267,7 +267,7 @@ Module modXml
     ''' when the file does not exist.
     ''' </summary>
     Public Function SetNeuenWertInKnoten(TagName As String, neuerWert As String, strPfadUndDatei As String) As Boolean
-        Dim altesDatum As String
+        Dim alterInhalt As String
         Dim alterWert As String
         Dim neuerWertUmhülltMitTag As String
         Dim xmlContent As String
@@ -275,9 +275,9 @@ Module modXml
 
         If IO.File.Exists(strPfadUndDatei) Then
             ' Inhalt der Datei einlesen
-            altesDatum = GetWertAusXmlKnoten(TagName, strPfadUndDatei)
+            alterInhalt = GetWertAusXmlKnoten(TagName, strPfadUndDatei)
             xmlContent = File.ReadAllText(strPfadUndDatei)
-            alterWert = $"<{TagName}>{altesDatum}</{TagName}>"
+            alterWert = $"<{TagName}>{alterInhalt}</{TagName}>"
             neuerWertUmhülltMitTag = $"<{TagName}>{neuerWert}</{TagName}>"
             ' The old text is escaped before use as a pattern and "$" is doubled in the new
             ' text, so characters with regex meaning in either value are taken literally.
