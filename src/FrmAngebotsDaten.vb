@@ -136,11 +136,7 @@ Public Class frmAngebotsDaten
                 ' box's LostFocus save ran before the insert and stored the old text. For
                 ' txtBetreffAnAutohaus this path applies the same space-to-%20 replacement
                 ' its LostFocus handler applies.
-                If Me.m_tbGewählteTextbox Is Me.txtBetreffAnAutohaus Then
-                    SetNutzerDatenXML(.Name.Substring(3), Replace(.Text, " ", "%20"))
-                Else
-                    SetNutzerDatenXML(.Name.Substring(3), .Text)
-                End If
+                SetNutzerDatenXML(.Name.Substring(3), If(Me.m_tbGewählteTextbox Is Me.txtBetreffAnAutohaus, Replace(.Text, " ", "%20"), .Text))
 
             End With
 

@@ -62,18 +62,7 @@ Public Class frmKundenStamm
         ' A single quote would end the string literal in the filter expression, so it is doubled;
         ' O'Neil becomes 'O''Neil%'.
         ' Wildcard and bracket characters are enclosed in brackets so they match literally.
-        Dim sb As New System.Text.StringBuilder()
-        For Each c As Char In strWert
-            Select Case c
-                Case "*"c, "%"c, "["c, "]"c
-                    sb.Append("[").Append(c).Append("]")
-                Case "'"c
-                    sb.Append("''")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString()
+        Return System.Text.RegularExpressions.Regex.Replace(strWert, "[\[\]*%]", "[$0]").Replace("'", "''")
     End Function
 
     ''' <summary>

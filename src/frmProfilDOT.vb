@@ -26,7 +26,7 @@ Public Class frmProfilDOT
         Dim strArrReifenalter() As String = {"6", "7", "8"}
         ' These values are formatted with the current culture, so Double.TryParse reads them back
         ' with the same decimal separator.
-        Dim StrArrProfilTiefe() As String = Array.ConvertAll(Of Double, String)(New Double() {3.0, 3.5, 4.0, 4.5, 5.0, 5.5, 6.0}, Function(d) d.ToString("0.0"))
+        Dim StrArrProfilTiefe() As String = {3.0, 3.5, 4.0, 4.5, 5.0, 5.5, 6.0}.Select(Function(d) d.ToString("0.0")).ToArray()
 
         With cboReifenalter
             .Items.AddRange(strArrReifenalter)
