@@ -57,19 +57,19 @@ Partial Public Class frmAngebote
         If strFilterName = "" Then
             strFilterName = " AND Name LIKE '%'"
         Else
-            strFilterName = " AND Name LIKE '%" & strFilterName & "%'"
+            strFilterName = " AND Name LIKE '%" & strFilterName.Replace("'", "''") & "%'"
         End If
 
         If strFilterFirma = "" Then
             strFilterFirma = " AND Firma LIKE '%'"
         Else
-            strFilterFirma = " AND Firma LIKE '%" & strFilterFirma & "%'"
+            strFilterFirma = " AND Firma LIKE '%" & strFilterFirma.Replace("'", "''") & "%'"
         End If
 
         If strFilterKennzeichen = "" Then
             strFilterKennzeichen = " AND Kennzeichen LIKE '%'"
         Else
-            strFilterKennzeichen = " AND Kennzeichen LIKE '%" & strFilterKennzeichen & "%'"
+            strFilterKennzeichen = " AND Kennzeichen LIKE '%" & strFilterKennzeichen.Replace("'", "''") & "%'"
         End If
 
         ' The leading Dimension LIKE '%' gives every later clause a term to attach its " AND " to,

@@ -335,9 +335,9 @@ Partial Public Class frmAngebote
                 pbToolStripAngeboteErstellen.Visible = True
 
                 With g_dsAngeboteKundenReifenFürSaison.Tables(0)
-                    ' Maximum is Rows.Count - 1 because Value is set to the loop index, so the
-                    ' last row fills the bar.
-                    pbToolStripAngeboteErstellen.Maximum = .Rows.Count - 1
+                    ' Maximum is the last row index (0 for an empty table) because Value is set
+                    ' to the loop index, so the last row fills the bar.
+                    pbToolStripAngeboteErstellen.Maximum = Math.Max(0, .Rows.Count - 1)
                     For i As Integer = 0 To .Rows.Count - 1
 
                         ' Every row of the seasonal offer table gets its offer built. False
@@ -382,7 +382,7 @@ Partial Public Class frmAngebote
                 pbToolStripAngeboteErstellen.Visible = True
 
                 With g_dsAngeboteKundenReifenFürSaison.Tables(0)
-                    pbToolStripAngeboteErstellen.Maximum = .Rows.Count - 1
+                    pbToolStripAngeboteErstellen.Maximum = Math.Max(0, .Rows.Count - 1)
                     For i As Integer = 0 To .Rows.Count - 1
 
                         ' True marks bulk sending, and each row index is passed. The closing

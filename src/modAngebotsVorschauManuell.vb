@@ -155,12 +155,12 @@ Module modAngebotsVorschauManuell
         ' Überprüft, ob man aus dem Hauptfenster manuelle Angebote beziehen möchte
         If g_intIDKundenAngebotManuell > 0 Then
             ' Das Kunden-Datengrid wird mit Daten befüllt
-            m_drKundenDatenManuell = g_dsAngeboteKundenReifenManuell.Tables(0).Rows(g_intIDKundenAngebotManuell)
+            m_drKundenDatenManuell = g_dsAngeboteKundenReifenManuell.Tables(0).Rows(g_intIDKundenAngebotManuell - 1)
 
             ' Datatable in der Vorschau erzeugen, mit Kundendaten
             strHtmlInhaltAngebotsKunde = ErstelleAngebotsVorschauKundeInHTML()
-            ' Here g_intIDKundenAngebotManuell is used directly as the row index of the customer
-            ' table. Only values above 0 rebuild Kunde.html; at 0 the file and
+            ' Here g_intIDKundenAngebotManuell is the 1-based record number, so ID 1 reads row 0 of
+            ' the customer table. Only values above 0 rebuild Kunde.html; at 0 the file and
             ' m_drKundenDatenManuell keep the customer from the previous call.
             System.IO.File.WriteAllText(strPfadUndDateiAngebotKundenVorschauHTML, strHtmlInhaltAngebotsKunde)
             If System.IO.File.Exists(strPfadUndDateiAngebotKundenVorschauHTML) Then

@@ -290,14 +290,13 @@ Module modXml
     End Function
     ''' <summary>
     ''' When KonfigHersteller.xml is missing, creates it with root Alle_Hersteller, one Hersteller
-    ''' element, and a single empty Name entry with ID "0". Otherwise it appends Name elements under
-    ''' the parent of the first Name.
+    ''' element, and a single empty Name entry with ID "0". Otherwise it appends one Name element
+    ''' under the parent of the first Name.
     ''' </summary>
     Public Sub SetXmlHersteller()
         Dim strXmlDatei As String = g_strPfadTool & "\Konfig\KonfigHersteller.xml"
         Dim xmlDoc As New XmlDocument
         Dim intCount As Integer
-        Dim intI As Integer
         Dim strResult As String
 
         Try
@@ -328,25 +327,21 @@ Module modXml
 
                 Dim strXPath = "//Name"
 
-                ' intCount is read once before the loop, so the nodes appended inside the loop do
-                ' not change how often it runs. Every appended Name gets the same ID, intCount.
-                ' Example: with 3 existing Name nodes, three "Continental" entries are added, all
-                ' with ID "3".
+                ' One "Continental" entry is appended, with the number of existing Name nodes as
+                ' its ID. Example: with 3 existing Name nodes it gets ID "3".
                 intCount = xmlDoc.SelectNodes(strXPath).Count
 
                 If intCount > 0 Then
 
-                    For intI = 0 To intCount - 1
-                        Dim xmlAttributby As XmlNode = xmlDoc.SelectNodes(strXPath).Item(0)
-                        Dim xmlNeuerElementName As XmlNode = xmlDoc.CreateElement("Name")
-                        xmlNeuerElementName.InnerText = "Continental"
+                    Dim xmlAttributby As XmlNode = xmlDoc.SelectNodes(strXPath).Item(0)
+                    Dim xmlNeuerElementName As XmlNode = xmlDoc.CreateElement("Name")
+                    xmlNeuerElementName.InnerText = "Continental"
 
-                        Dim xmlNeuesAttribut As XmlAttribute = xmlDoc.CreateAttribute("ID")
-                        xmlNeuesAttribut.Value = intCount.ToString
-                        xmlNeuerElementName.Attributes.Append(xmlNeuesAttribut)
-                        xmlAttributby.ParentNode.AppendChild(xmlNeuerElementName)
-                        xmlDoc.Save(strXmlDatei)
-                    Next
+                    Dim xmlNeuesAttribut As XmlAttribute = xmlDoc.CreateAttribute("ID")
+                    xmlNeuesAttribut.Value = intCount.ToString
+                    xmlNeuerElementName.Attributes.Append(xmlNeuesAttribut)
+                    xmlAttributby.ParentNode.AppendChild(xmlNeuerElementName)
+                    xmlDoc.Save(strXmlDatei)
 
                 Else
                     strResult = "Kein Knoten vorhanden"

@@ -27,10 +27,13 @@ Public Class AngebotslisteTests
     <Fact>
     Public Sub Liste_lädt_filtert_wechselt_die_Saison_und_tauscht_Angebotsplätze()
         Dim liste = Angebotsliste()
-        Dim intAlle, intGefiltert As Integer
+        Dim intAlle, intGefiltert, intApostroph As Integer
         Dim strGanzjahr As String = Nothing
         Oberflaeche.Ausführen(Sub()
                                   intAlle = liste.dgvKundenListe.Rows.Count
+                                  liste.txtSucheName.Text = "D'Angelo"
+                                  Oberflaeche.Klicken(liste.cmdFiltern)
+                                  intApostroph = liste.dgvKundenListe.Rows.Count
                                   liste.txtSucheName.Text = "Maier"
                                   Oberflaeche.Klicken(liste.cmdFiltern)
                                   intGefiltert = liste.dgvKundenListe.Rows.Count
@@ -41,6 +44,7 @@ Public Class AngebotslisteTests
                                   Oberflaeche.Klicken(liste.optSaison)
                               End Sub)
         Assert.Equal(3, intAlle)
+        Assert.Equal(0, intApostroph)
         Assert.Equal(1, intGefiltert)
         Assert.Equal("AllSeasonContact 2", strGanzjahr)
         Assert.Equal("Winter", g_strSaison)
